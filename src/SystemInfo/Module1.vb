@@ -1,0 +1,38 @@
+Imports System.Management
+Imports DevComponents.DotNetBar
+Imports System.Windows.Forms
+Imports System.Security.Cryptography
+Imports VMPCL
+
+Namespace SystemInfo
+Partial Module Module1
+    Private objWMI As Object = GetObject("WinMgmts:/root/cimv2")
+    Private colItems, objItem As Object, dtmDate As DateTime
+    Private objTreeNode1, objTreeNode2, objTreeNode3 As TreeNode
+    Private ObjAL As New ArrayList
+    Private temp As String
+    Private i As Byte
+    Private value As String
+    Private imageID As Byte
+
+    Private Sub AddChildNodeValue(ByVal ParentNode As TreeNode)
+        Try
+            ' The Byte counter caps this at 256 entries; any exception lands in the empty Catch,
+            ' skipping later entries and the Clear.
+            For i = 0 To ObjAL.Count - 1
+                value = ObjAL(i).Split("@")(0)
+                ' Text after "@" must be an integer from 0 to 255.
+                imageID = ObjAL(i).Split("@")(1)
+                ParentNode.Nodes.Add(New TreeNode(value, imageID, imageID))
+            Next
+            ObjAL.Clear()
+        Catch : End Try
+    End Sub
+
+    Partial Public Class GetHardwareInfo
+        Public Sub New()
+        End Sub
+    End Class
+
+End Module
+End Namespace

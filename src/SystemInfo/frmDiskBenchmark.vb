@@ -1,0 +1,353 @@
+Imports W10MPCL
+
+Namespace SystemInfo
+Public Class frmDiskBenchmark
+
+    ''' <summary>
+    ''' These flags decide which tests DoWork runs.
+    ''' </summary>
+    Dim checkAll As Boolean
+    Dim checkSeq As Boolean
+    Dim check512k As Boolean
+    Dim check4k As Boolean
+
+    ''' <summary>
+    ''' Results show at 25 points, progress text at 11.
+    ''' </summary>
+    Dim fontSizeResult As Single = 25
+    Dim fontSizeBenchmarking As Single = 11
+
+    Dim str1 As String = "All"
+    Dim str2 As String = "Benchmarking"
+    Dim str3 As String = "Benchmarking"
+    Dim str4 As String = "Reading"
+    Dim str5 As String = "Writing"
+
+    Private Sub frmDiskBenchmark_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Call MultiLanguage()
+
+        Call SetControlProperty()
+
+        Call LoadData()
+    End Sub
+
+    Private Sub LoadData()
+        Dim partitionList As ArrayList()
+
+        Dim count As Byte = 0
+
+        For Each disk In GetObject("winmgmts:").ExecQuery("SELECT * FROM Win32_DiskDrive")
+            Dim caption As String = disk.Caption
+            Dim deviceID As String = disk.DeviceID
+
+            Dim result As ArrayList = W10MPCL.DetectHardwares.DiskDrive_DeviceID_To_DiskPartition_DeviceID(deviceID)
+
+            For Each str In result
+                Dim result1 = W10MPCL.DetectHardwares.GetPartitionUppercaseFromWin32_DiskPartition_DeviceID(str)
+
+                ' The caption goes first so the matching loop can read it back from index 0.
+                result1.Insert(0, caption)
+
+                ReDim Preserve partitionList(count)
+                partitionList(count) = result1
+                count = count + 1
+
+                ' Keeps the window responsive during the WMI query.
+                Application.DoEvents()
+            Next
+        Next
+
+        Dim items As New ArrayList
+
+        For Each drive In IO.DriveInfo.GetDrives
+            ' A drive that throws while being checked is left out of the list.
+            Try
+                If drive.IsReady = True Then
+                    If drive.DriveType = IO.DriveType.Fixed OrElse drive.DriveType = IO.DriveType.Removable Then
+
+                        Dim str As String = drive.Name
+
+
+                        For Each partitionInfo In partitionList
+                            ' Each entry holds the disk caption at index 0, then its partition
+                            ' letters. The drive name "C:\" is compared as "C:", and a match gives
+                            ' "C:\(caption)C:\".
+                            If partitionInfo.Contains(str.Replace("\", "")) Then
+                                str = str & "(" & partitionInfo(0) & ")" & str
+                            End If
+                        Next
+
+                        items.Add(str)
+                    End If
+
+                End If
+            Catch ex As Exception
+            End Try
+
+            Application.DoEvents()
+
+        Next
+
+        W10MPCL.ComboBoxSetting.AddDataToComboBox(cmbDriveLetters, items)
+
+
+        items.Clear()
+        items.Add("100MB")
+        items.Add("10MB")
+
+        W10MPCL.ComboBoxSetting.AddDataToComboBox(cmbFileSize, items)
+
+
+        items.Clear()
+        items.Add("1")
+        items.Add("3")
+        items.Add("5")
+        items.Add("10")
+        items.Add("15")
+
+        W10MPCL.ComboBoxSetting.AddDataToComboBox(cmbRepeat, items)
+
+        ' Index 2 selects "5" as the default repeat count.
+        cmbRepeat.SelectedIndex = 2
+    End Sub
+
+    Private Sub MultiLanguage()
+        ' The designer texts are the English defaults, so translation runs only for other
+        ' languages.
+        If W10MPCL.MultiLanguage.CurrentLanguage <> _
+            W10MPCL.MultiLanguage.LanguageType.English.ToString Then
+
+            Call W10MPCL.MultiLanguage.ComponentUpdateLangText(Me, 2957)
+
+            Call W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXAll, 2952)
+            Call W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXSeq, 2954)
+
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(str1, 2952)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(str2, 2953)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(str3, 2958)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(str4, 2955)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(str5, 2956)
+
+            ' The " Speed" suffix is added only in this branch.
+            lblRead.Text = str4 & " Speed"
+            lblWrite.Text = str5 & " Speed"
+        End If
+    End Sub
+
+    Private Sub SetControlProperty()
+        Call W10MPCL.FormSetting.SetFormAllControlsFontSize(Me)
+    End Sub
+
+    Private Sub btnXAll_Click(sender As Object, e As EventArgs) Handles btnXAll.Click
+        ' The Tag, not the Text, tells the idle and running states apart, because the Text is
+        ' replaced by translated strings.
+        If btnXAll.Tag = "btnxAll" Then
+
+            btnXAll.Text = str2
+            btnXAll.Tag = "btnxBenchmarking"
+
+            lblSeqRead.Text = ""
+            lblSeqWrite.Text = ""
+            lbl512KRead.Text = ""
+            lbl512KWrite.Text = ""
+            lbl4KRead.Text = ""
+            lbl4KWrite.Text = ""
+
+            gpOptions.Enabled = False
+
+            btnXSeq.Enabled = False
+            btnx512K.Enabled = False
+            btnx4K.Enabled = False
+
+            ' The other test flags are left as they were; checkAll alone selects every test in
+            ' DoWork.
+            checkAll = True
+
+            ' Only the All run can be cancelled; the single-test buttons disable All while they
+            ' run.
+            BackgroundWorker1.WorkerSupportsCancellation = True
+            BackgroundWorker1.RunWorkerAsync()
+        Else
+            btnXAll.Text = str1
+            btnXAll.Tag = "btnxAll"
+
+            ' All stays disabled after a cancel request until DoWork reaches its next check
+            ' between tests or the run completes. A test already running is not interrupted.
+            btnXAll.Enabled = False
+
+            BackgroundWorker1.CancelAsync()
+        End If
+
+
+    End Sub
+
+    Private Sub btnXSeq_Click(sender As Object, e As EventArgs) Handles btnXSeq.Click
+        gpOptions.Enabled = False
+
+        btnXAll.Enabled = False
+        btnXSeq.Enabled = False
+        btnx512K.Enabled = False
+        btnx4K.Enabled = False
+
+        checkAll = False
+        checkSeq = True
+        check512k = False
+        check4k = False
+
+        BackgroundWorker1.RunWorkerAsync()
+    End Sub
+
+    Private Sub btnx512K_Click(sender As Object, e As EventArgs) Handles btnx512K.Click
+        gpOptions.Enabled = False
+
+        btnXAll.Enabled = False
+        btnXSeq.Enabled = False
+        btnx512K.Enabled = False
+        btnx4K.Enabled = False
+
+        checkAll = False
+        check512k = True
+        check4k = False
+        checkSeq = False
+
+        BackgroundWorker1.RunWorkerAsync()
+    End Sub
+
+    Private Sub btnx4K_Click(sender As Object, e As EventArgs) Handles btnx4K.Click
+        gpOptions.Enabled = False
+
+        btnXAll.Enabled = False
+        btnXSeq.Enabled = False
+        btnx512K.Enabled = False
+        btnx4K.Enabled = False
+
+        checkAll = False
+        check512k = False
+        check4k = True
+        checkSeq = False
+
+        BackgroundWorker1.RunWorkerAsync()
+    End Sub
+
+    Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+        Dim tester As New Benchmark.Benchmark(cmbDriveLetters.SelectedValue.ToString)
+
+        ' Only "100MB" and "10MB" are offered, so one branch always matches.
+        If cmbFileSize.SelectedValue.ToString = "100MB" Then
+            tester.FileSize = Benchmark.FileSize.file_100_MB
+        ElseIf cmbFileSize.SelectedValue.ToString = "10MB" Then
+            tester.FileSize = Benchmark.FileSize.file_10_MB
+        End If
+
+        ' The repeat text converts directly, "5" becomes 5.
+        tester.AmountOfRepeats = Convert.ToUInt32(cmbRepeat.SelectedValue)
+
+        If checkAll OrElse checkSeq Then
+            Call SeqReadWrite(tester)
+        End If
+
+        ' Cancellation is checked only between tests, so a cancel waits for the current test to
+        ' finish.
+        If BackgroundWorker1.CancellationPending Then
+            e.Cancel = True
+            btnXAll.Enabled = True
+            Exit Sub
+        End If
+
+
+        If checkAll OrElse check512k Then
+            Call _512KReadWrite(tester)
+        End If
+
+        If BackgroundWorker1.CancellationPending Then
+            e.Cancel = True
+            btnXAll.Enabled = True
+            Exit Sub
+        End If
+
+
+        If checkAll OrElse check4k Then
+            Call _4KReadWrite(tester)
+        End If
+
+    End Sub
+
+    Private Sub SeqReadWrite(ByVal tester As Benchmark.Benchmark)
+        lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeBenchmarking)
+        lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeBenchmarking)
+
+        lblSeqRead.Text = str3 & "..."
+        lblSeqWrite.Text = str3 & "..."
+
+        ' Lets the "Benchmarking..." text paint before the blocking Run call.
+        Application.DoEvents()
+
+        tester.WayToGo = Benchmark.BenchmarkWay.Sequential
+        Dim result As Benchmark.TestResult = tester.Run()
+
+        lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+        lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+
+        ' Two decimals, so 123.456 MB/s shows as "123.46".
+        lblSeqRead.Text = Format(result.ReadSpeedMBps, "0.00")
+        lblSeqWrite.Text = Format(result.WriteSpeedMBps, "0.00")
+        Application.DoEvents()
+    End Sub
+
+    Private Sub _512KReadWrite(ByVal tester As Benchmark.Benchmark)
+        lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, 11)
+        lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, 11)
+
+        lbl512KRead.Text = str3 & "..."
+        lbl512KWrite.Text = str3 & "..."
+        Application.DoEvents()
+
+        ' The block size is given in bytes: 512 * 1024 = 524288.
+        tester.WayToGo = 512 * 1024
+        Dim result As Benchmark.TestResult = tester.Run()
+
+        lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+        lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+
+        lbl512KRead.Text = Format(result.ReadSpeedMBps, "0.00")
+        lbl512KWrite.Text = Format(result.WriteSpeedMBps, "0.00")
+        Application.DoEvents()
+    End Sub
+
+    Private Sub _4KReadWrite(ByVal tester As Benchmark.Benchmark)
+        lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeBenchmarking)
+        lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeBenchmarking)
+
+        lbl4KRead.Text = str3 & "..."
+        lbl4KWrite.Text = str3 & "..."
+        Application.DoEvents()
+
+        ' 4 * 1024 = 4096 bytes per block.
+        tester.WayToGo = 4 * 1024
+        Dim result As Benchmark.TestResult = tester.Run()
+
+        lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+        lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+
+        lbl4KRead.Text = Format(result.ReadSpeedMBps, "0.00")
+        lbl4KWrite.Text = Format(result.WriteSpeedMBps, "0.00")
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Runs after the chosen tests finish or after a cancel, and resets the Tag so the next All
+    ''' click starts a new run.
+    ''' </summary>
+    Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        'finished
+        btnXAll.Text = str1
+        btnXAll.Tag = "btnxAll"
+
+        btnXAll.Enabled = True
+        btnXSeq.Enabled = True
+        btnx512K.Enabled = True
+        btnx4K.Enabled = True
+        gpOptions.Enabled = True
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,34 @@
+Namespace SystemInfo2
+Partial Module HardwareReport
+    Dim _wmiService As Object = GetObject("WinMgmts:/root/cimv2")
+    Dim _lastSelectedItem As Object
+    Dim _cachedSender As Object
+    Dim _pendingEntries As New ArrayList
+    Dim _rootNode As TreeNode
+    Dim _selectedNode As TreeNode
+    Dim _hoverNode As TreeNode
+    Dim _lastKey As String
+    Dim _lastLevel As Byte
+    Dim _currentText As String
+    Dim _currentImage As Byte
+    Private Sub PopulateNodes(ByVal parentNode As TreeNode)
+        Try
+            Dim index As Integer
+            For index = 0 To _pendingEntries.Count - 1
+                _currentText = _pendingEntries(index).Split("@")(0)
+                ' The text after "@" must convert to a Byte (0-255) and sets both the normal and
+                ' selected image.
+                _currentImage = _pendingEntries(index).Split("@")(1)
+                parentNode.Nodes.Add(New TreeNode(_currentText, _currentImage, _currentImage))
+            Next
+            ' Skipped when any entry fails to parse, so the queue keeps every entry even though
+            ' the earlier ones were already added as nodes.
+            _pendingEntries.Clear()
+        Catch
+        End Try
+
+    End Sub
+    Partial Public Class HardwareReader
+    End Class
+End Module
+End Namespace
