@@ -42,7 +42,7 @@ Public Class frmDiskBenchmark
 
             Dim result As ArrayList = W10MPCL.DetectHardwares.DiskDrive_DeviceID_To_DiskPartition_DeviceID(deviceID)
 
-            For Each str In result
+            For Each str As String In result
                 Dim result1 = W10MPCL.DetectHardwares.GetPartitionUppercaseFromWin32_DiskPartition_DeviceID(str)
 
                 ' The caption goes first so the matching loop can read it back from index 0.

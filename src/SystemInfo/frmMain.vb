@@ -1,10 +1,13 @@
 Namespace SystemInfo
 Public Class frmMain
     ''' <summary>
-    ''' One reader and one builder serve every category selection for the life of the form.
+    ''' One reader and one builder, with the hardware and OS readers of Module1, serve every category
+    ''' selection for the life of the form.
     ''' </summary>
     Dim hardwareReader As New SystemInfo2.HardwareReport.HardwareReader
     Dim reportBuilder As New SystemInfo2.HardwareReport.ReportBuilder
+    Dim hardwareInfo As New GetHardwareInfo
+    Dim osInfo As New GetOSInfo
     Dim openWait As Form
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -314,7 +317,7 @@ Public Class frmMain
 
         ' The wait form is shown modeless with this form as owner. DoEvents lets it paint before
         ' the blocking populate call below.
-        openWait = New W7MPCL.frmInitializing
+        openWait = New frmGather
         openWait.Show(Me)
         Application.DoEvents()
 
@@ -336,7 +339,7 @@ Public Class frmMain
                     hardwareReader.PopulateDeviceTree(tvDetails)
                 Case "bios"
                     tvDetails.ImageList = BiosIcons
-                    hardwareReader.PopulateBiosTree(tvDetails)
+                    hardwareInfo.GetBIOS(tvDetails)
                 Case "cpu"
                     tvDetails.ImageList = CpuIcons
                     hardwareReader.PopulateCpuTree(tvDetails)
@@ -345,22 +348,22 @@ Public Class frmMain
                     hardwareReader.PopulateMemoryTree(tvDetails)
                 Case "drive"
                     tvDetails.ImageList = DriveIcons
-                    hardwareReader.PopulateDriveTree(tvDetails)
+                    hardwareInfo.GetDrive(tvDetails)
                 Case "logicaldisk"
                     tvDetails.ImageList = LogicalDiskIcons
-                    hardwareReader.PopulateLogicalDiskTree(tvDetails)
+                    hardwareInfo.GetLogicalDisk(tvDetails)
                 Case "video"
                     tvDetails.ImageList = VideoIcons
-                    hardwareReader.PopulateVideoTree(tvDetails)
+                    hardwareInfo.GetVideo(tvDetails)
                 Case "audio"
                     tvDetails.ImageList = AudioIcons
-                    hardwareReader.PopulateAudioTree(tvDetails)
+                    hardwareInfo.GetAudio(tvDetails)
                 Case "network"
                     tvDetails.ImageList = NetworkIcons
-                    hardwareReader.PopulateNetworkTree(tvDetails)
+                    hardwareInfo.GetNetWork(tvDetails)
                 Case "external"
                     tvDetails.ImageList = ExternalIcons
-                    hardwareReader.PopulateExternalTree(tvDetails)
+                    hardwareInfo.GetExtral(tvDetails)
                 Case "softwareinfo"
                     tvDetails.ImageList = SoftwareIcons
                     reportBuilder.AddSystemSummary(tvDetails)
@@ -404,7 +407,7 @@ Public Class frmMain
                     reportBuilder.AddEventLogNodes(tvDetails)
                 Case "update"
                     tvDetails.ImageList = HotFixIcons
-                    reportBuilder.AddHotFixNodes(tvDetails)
+                    osInfo.GetQuickFixEngineering(tvDetails)
             End Select
 
             ' Hot fixes, codecs and mainboard stay collapsed; every other category opens fully.

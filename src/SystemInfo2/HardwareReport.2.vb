@@ -198,14 +198,14 @@ Partial Module HardwareReport
                     HardwareReport._lastLevel = CByte((HardwareReport._lastLevel + 1))
                 End If
             Next
-            If (HardwareReport._lastLevel > 9) Then
+            If (HardwareReport._lastLevel > 1) Then
                 HardwareReport._selectedNode = New TreeNode("Network Adapter", 5, 5)
                 HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
                 For Each adapter As Object In HardwareReport._lastSelectedItem
                     HardwareReport._pendingEntries.Add(((adapter.NetConnectionID & " - ") & adapter.Name) & " (" & GetConnectionStatusName(adapter.NetConnectionStatus) & ")" & "@5")
                     PopulateNodes(HardwareReport._selectedNode)
                 Next
-            ElseIf (HardwareReport._lastLevel = 9) Then
+            ElseIf (HardwareReport._lastLevel = 1) Then
                 For Each adapter As Object In HardwareReport._lastSelectedItem
                     HardwareReport._selectedNode = New TreeNode("Network Adapter: " & adapter.NetConnectionID & " - " & adapter.Name & " (" & GetConnectionStatusName(adapter.NetConnectionStatus) & ")", 5, 5)
                     HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
@@ -290,6 +290,80 @@ Partial Module HardwareReport
                 HardwareReport._pendingEntries.Add("Graphics (Desktop performance for Windows Aero): " & score.GraphicsScore & "@12")
                 HardwareReport._pendingEntries.Add("Gaming graphics (3D business and gaming graphics performance): " & score.D3DScore & "@12")
                 HardwareReport._pendingEntries.Add("Primary hard disk (Disk data transfer rate): " & score.DiskScore & "@12")
+                PopulateNodes(HardwareReport._rootNode)
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' One top-level node for each processor, named by it, with its properties below. A
+        ''' property the processor lacks leaves its line empty and the other lines stand.
+        ''' </summary>
+        Public Sub PopulateCpuTree(ByVal treeView As TreeView)
+            On Error Resume Next
+            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_Processor")
+            For Each processor As Object In HardwareReport._lastSelectedItem
+                HardwareReport._rootNode = New TreeNode(Trim(processor.Name), 0, 0)
+                treeView.Nodes.Add(HardwareReport._rootNode)
+                HardwareReport._pendingEntries.Add("Manufacturer: " & processor.Manufacturer & "@1")
+                HardwareReport._pendingEntries.Add("Description: " & processor.Description & "@2")
+                HardwareReport._pendingEntries.Add("Architecture: " & GetArchitectureName(processor.Architecture) & "@2")
+                HardwareReport._pendingEntries.Add("Address Width: " & processor.AddressWidth & " bit@2")
+                HardwareReport._pendingEntries.Add("Data Width: " & processor.DataWidth & " bit@2")
+                HardwareReport._pendingEntries.Add("Family: " & processor.Family & "@2")
+                HardwareReport._pendingEntries.Add("Revision: " & processor.Revision & "@2")
+                HardwareReport._pendingEntries.Add("Processor ID: " & processor.ProcessorId & "@2")
+                HardwareReport._pendingEntries.Add("Number Of Cores: " & processor.NumberOfCores & "@2")
+                HardwareReport._pendingEntries.Add("Number Of Logical Processors: " & processor.NumberOfLogicalProcessors & "@2")
+                HardwareReport._pendingEntries.Add("Current Clock Speed: " & processor.CurrentClockSpeed & " MHz@3")
+                HardwareReport._pendingEntries.Add("Max Clock Speed: " & processor.MaxClockSpeed & " MHz@3")
+                HardwareReport._pendingEntries.Add("External Clock: " & processor.ExtClock & " MHz@3")
+                ' Win32_Processor gives the cache sizes in kilobytes.
+                HardwareReport._pendingEntries.Add("L2 Cache Size: " & W7MPCL.FormatUnit.FormatBytes(processor.L2CacheSize * 1024)(0) & W7MPCL.FormatUnit.FormatBytes(processor.L2CacheSize * 1024)(1) & "@4")
+                HardwareReport._pendingEntries.Add("L3 Cache Size: " & W7MPCL.FormatUnit.FormatBytes(processor.L3CacheSize * 1024)(0) & W7MPCL.FormatUnit.FormatBytes(processor.L3CacheSize * 1024)(1) & "@4")
+                HardwareReport._pendingEntries.Add("Power Management Supported: " & processor.PowerManagementSupported & "@5")
+                ' CurrentVoltage is in tenths of a volt, so 12 reads as 1.2 V.
+                HardwareReport._pendingEntries.Add("Current Voltage: " & processor.CurrentVoltage / 10 & " V@6")
+                HardwareReport._pendingEntries.Add("Load Percentage: " & processor.LoadPercentage & " %@7")
+                PopulateNodes(HardwareReport._rootNode)
+            Next
+        End Sub
+
+        Private Function GetArchitectureName(ByVal architecture As UShort) As String
+            Select Case architecture
+                Case 0
+                    Return "x86"
+                Case 1
+                    Return "MIPS"
+                Case 2
+                    Return "Alpha"
+                Case 3
+                    Return "PowerPC"
+                Case 6
+                    Return "ia64"
+                Case 9
+                    Return "x64"
+                Case Else
+                    Return "Unknown"
+            End Select
+        End Function
+
+        ''' <summary>
+        ''' One top-level node for each memory module, named by its bank and slot, with its
+        ''' properties below.
+        ''' </summary>
+        Public Sub PopulateMemoryTree(ByVal treeView As TreeView)
+            On Error Resume Next
+            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_PhysicalMemory")
+            For Each memory As Object In HardwareReport._lastSelectedItem
+                HardwareReport._rootNode = New TreeNode(memory.BankLabel & " " & memory.DeviceLocator, 0, 0)
+                treeView.Nodes.Add(HardwareReport._rootNode)
+                HardwareReport._pendingEntries.Add("Capacity: " & W7MPCL.FormatUnit.FormatBytes(CLng(memory.Capacity))(0) & W7MPCL.FormatUnit.FormatBytes(CLng(memory.Capacity))(1) & "@1")
+                HardwareReport._pendingEntries.Add("Speed: " & memory.Speed & " MHz@1")
+                HardwareReport._pendingEntries.Add("Manufacturer: " & memory.Manufacturer & "@1")
+                HardwareReport._pendingEntries.Add("Part Number: " & Trim(memory.PartNumber) & "@1")
+                HardwareReport._pendingEntries.Add("Serial Number: " & memory.SerialNumber & "@1")
+                HardwareReport._pendingEntries.Add("Data Width: " & memory.DataWidth & " bit@1")
+                HardwareReport._pendingEntries.Add("Total Width: " & memory.TotalWidth & " bit@1")
                 PopulateNodes(HardwareReport._rootNode)
             Next
         End Sub

@@ -23,6 +23,8 @@ Partial Module HardwareReport
             treeView_0.Nodes.Add(New TreeNode("Current User Name: " & Environment.UserName, 2, 2))
             _lastSelectedItem = _wmiService.ExecQuery("SELECT * From Win32_OperatingSystem")
             For Each operatingSystem As Object In _lastSelectedItem
+                ' The install date below is read from this instance.
+                _cachedSender = operatingSystem
                 Dim CSDVersion As String = operatingSystem.CSDVersion
                 ' A null CSDVersion becomes Nothing, which VB compares equal to "". Systems
                 ' without a service pack string therefore get no parenthesised suffix.

@@ -15,10 +15,12 @@ Partial Module HardwareReport
         Try
             Dim index As Integer
             For index = 0 To _pendingEntries.Count - 1
-                _currentText = _pendingEntries(index).Split("@")(0)
-                ' The text after "@" must convert to a Byte (0-255) and sets both the normal and
-                ' selected image.
-                _currentImage = _pendingEntries(index).Split("@")(1)
+                ' The entry ends in "@" and the image number, so the text may hold "@" itself, as
+                ' processor names do ("... CPU @ 2.80GHz").
+                _currentText = _pendingEntries(index).Substring(0, _pendingEntries(index).LastIndexOf("@"))
+                ' The text after the last "@" must convert to a Byte (0-255) and sets both the
+                ' normal and selected image.
+                _currentImage = _pendingEntries(index).Substring(_pendingEntries(index).LastIndexOf("@") + 1)
                 parentNode.Nodes.Add(New TreeNode(_currentText, _currentImage, _currentImage))
             Next
             ' Skipped when any entry fails to parse, so the queue keeps every entry even though
