@@ -71,13 +71,13 @@ Public Class WindowTests
     <Fact>
     Public Sub LicenceDialogButtonsRunTheLicensingScript()
         PutSlmgrOnPath()
-        Dim windows As List(Of Form) = OpenDialog("license", {"btnXDLV", "btnXLED"})
+        Dim windows As List(Of Form) = OpenDialog("license", {"btnXDLV", "btnXLED", "btnXCancel"})
         Assert.IsType(Of SystemInfo.frmViewLicense)(windows.Single())
     End Sub
 
     <Fact>
     Public Sub ReportDialogButtonsEndInItsMessageBoxWhereTheHostCannotLaunch()
-        Dim windows As List(Of Form) = OpenDialog("report", {"btnXSDR", "btnXPE", "btnXBUR"})
+        Dim windows As List(Of Form) = OpenDialog("report", {"btnXSDR", "btnXPE", "btnXBUR", "btnXCancel"})
         Assert.IsType(Of SystemInfo.frmReport)(windows(0))
         Assert.Equal(3, windows.Skip(1).Count(Function(box) box.GetType.Name = "MessageBoxForm"))
     End Sub
@@ -88,7 +88,7 @@ Public Class WindowTests
         Dim answer As Action(Of Form) = Sub(window)
                                             If TypeOf window Is SystemInfo.frmExternalIPAddress Then
                                                 shown.Add(CType(Member(window, "lblAddress"), Label).Text)
-                                                window.Close()
+                                                CType(Member(window, "btnXCancel"), Button).PerformClick()
                                             Else
                                                 shown.Add(MessageText(window))
                                                 window.DialogResult = DialogResult.OK
@@ -107,8 +107,8 @@ Public Class WindowTests
     End Sub
 
     ''' <summary>
-    ''' Selects the node that opens a dialog, clicks each button named, closes the dialog and answers
-    ''' each message box. Returns the dialog and the message boxes in the order they opened.
+    ''' Selects the node that opens a dialog, clicks each button named (the last closes it) and
+    ''' answers each message box. Returns the dialog and the message boxes in the order they opened.
     ''' </summary>
     Private Shared Function OpenDialog(ByVal tag As String, ByVal buttons As String()) As List(Of Form)
         Dim windows As List(Of Form) = Nothing
@@ -122,7 +122,6 @@ Public Class WindowTests
                                                                           For Each name As String In buttons
                                                                               CType(Member(window, name), Button).PerformClick()
                                                                           Next
-                                                                          window.Close()
                                                                       End Sub)
                                                End If
                                            End Sub)
