@@ -18,10 +18,15 @@ Public Class SoftwareTests
     Private Shared ReadOnly InstallDate As String = CStr(New DateTime(2024, 3, 1, 11, 0, 0, DateTimeKind.Utc).ToLocalTime)
 
     <Fact>
-    Public Sub SummaryShowsTheInstallDate()
+    Public Sub SummaryShowsTheInstallDateAndTheLastShutdown()
+        Dim shutdown As New DateTime(2024, 12, 14, 22, 0, 0, DateTimeKind.Utc)
+        Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("SYSTEM\CurrentControlSet\Control\Windows")
+            key.SetValue("ShutdownTime", BitConverter.GetBytes(shutdown.ToFileTimeUtc), RegistryValueKind.Binary)
+        End Using
         Dim lines As List(Of String) = Category("softwareinfo")
         Assert.Contains("Operating System: Microsoft Windows 7 Ultimate 64-bit (Service Pack 1)", lines)
         Assert.Contains("Install Date: " & InstallDate, lines)
+        Assert.Contains("Last Shutdown Time: " & shutdown.ToLocalTime.ToString, lines)
     End Sub
 
     <Fact>

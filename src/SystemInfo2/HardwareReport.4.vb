@@ -45,7 +45,7 @@ Partial Module HardwareReport
             treeView_0.Nodes.Add(New TreeNode("Internet Explorer: " & GetInternetExplorerVersion(), 5, 5))
             treeView_0.Nodes.Add(New TreeNode("DirectX: " & GetDirectXVersion(), 6, 6))
             Dim windowsKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Windows")
-            Dim shutdownBytes As Byte() = CType(windowsKey.GetValue("Shutdown Time", ""), Byte())
+            Dim shutdownBytes As Byte() = CType(windowsKey.GetValue("ShutdownTime", ""), Byte())
             Dim shutdownTime As New DateTime()
             ' Only the first 8 bytes are read, as an Int64 in machine byte order.
             shutdownTime = shutdownTime.AddTicks(BitConverter.ToInt64(shutdownBytes, 0))
