@@ -90,8 +90,8 @@ Public Class HardwareTests
     <Fact>
     Public Sub LogicalDisksShowSizeAndFreeSpace()
         Dim lines As List(Of String) = Category("logicaldisk")
-        Assert.Equal({"C: Local Fixed Disk", "  容量： 102400 MB (剩余 51200MB)", "  文件系统： NTFS", "  卷标： System"}, lines.Take(4))
-        Assert.Contains("D: Local Fixed Disk", lines)
+        Assert.Equal({"C: Local Fixed Disk", "  容量： 102400 MB (剩余 51200MB)", "  文件系统： NTFS", "  卷标： System@Home"}, lines.Take(4))
+        Assert.Equal({"D: Local Fixed Disk", "  容量： 204800 MB (剩余 10240MB)"}, lines.Skip(lines.IndexOf("D: Local Fixed Disk")).Take(2))
     End Sub
 
     <Fact>

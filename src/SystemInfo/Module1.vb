@@ -20,9 +20,11 @@ Partial Module Module1
             ' The Byte counter caps this at 256 entries; any exception lands in the empty Catch,
             ' skipping later entries and the Clear.
             For i = 0 To ObjAL.Count - 1
-                value = ObjAL(i).Split("@")(0)
-                ' Text after "@" must be an integer from 0 to 255.
-                imageID = ObjAL(i).Split("@")(1)
+                ' The entry ends in "@" and the image number, so the text may hold "@" itself, as
+                ' volume labels and share names can.
+                value = ObjAL(i).Substring(0, ObjAL(i).LastIndexOf("@"))
+                ' Text after the last "@" must be an integer from 0 to 255.
+                imageID = ObjAL(i).Substring(ObjAL(i).LastIndexOf("@") + 1)
                 ParentNode.Nodes.Add(New TreeNode(value, imageID, imageID))
             Next
             ObjAL.Clear()
