@@ -202,13 +202,17 @@ Partial Module HardwareReport
                 HardwareReport._selectedNode = New TreeNode("Network Adapter", 5, 5)
                 HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
                 For Each adapter As Object In HardwareReport._lastSelectedItem
-                    HardwareReport._pendingEntries.Add(((adapter.NetConnectionID & " - ") & adapter.Name) & " (" & GetConnectionStatusName(adapter.NetConnectionStatus) & ")" & "@5")
+                    If (adapter.NetConnectionID <> "") Then
+                        HardwareReport._pendingEntries.Add(((adapter.NetConnectionID & " - ") & adapter.Name) & " (" & GetConnectionStatusName(adapter.NetConnectionStatus) & ")" & "@5")
+                    End If
                     PopulateNodes(HardwareReport._selectedNode)
                 Next
             ElseIf (HardwareReport._lastLevel = 1) Then
                 For Each adapter As Object In HardwareReport._lastSelectedItem
-                    HardwareReport._selectedNode = New TreeNode("Network Adapter: " & adapter.NetConnectionID & " - " & adapter.Name & " (" & GetConnectionStatusName(adapter.NetConnectionStatus) & ")", 5, 5)
-                    HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
+                    If (adapter.NetConnectionID <> "") Then
+                        HardwareReport._selectedNode = New TreeNode("Network Adapter: " & adapter.NetConnectionID & " - " & adapter.Name & " (" & GetConnectionStatusName(adapter.NetConnectionStatus) & ")", 5, 5)
+                        HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
+                    End If
                 Next
             End If
 

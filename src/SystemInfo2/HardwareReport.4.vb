@@ -46,6 +46,7 @@ Partial Module HardwareReport
             treeView_0.Nodes.Add(New TreeNode("DirectX: " & GetDirectXVersion(), 6, 6))
             Dim windowsKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Windows")
             Dim shutdownBytes As Byte() = CType(windowsKey.GetValue("ShutdownTime", ""), Byte())
+            windowsKey.Close()
             Dim shutdownTime As New DateTime()
             ' Only the first 8 bytes are read, as an Int64 in machine byte order.
             shutdownTime = shutdownTime.AddTicks(BitConverter.ToInt64(shutdownBytes, 0))
@@ -63,17 +64,18 @@ Partial Module HardwareReport
         Private Function GetInternetExplorerVersion() As String
             Dim result As String
             Try
-                Dim version As String = CStr(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Internet Explorer").GetValue("Version"))
+                Dim version As String = CStr(Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Internet Explorer", "Version", Nothing))
                 Dim registryKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Internet Settings")
                 ' A missing MinorVersion comes back as Nothing, which this late-bound comparison
                 ' treats as "", so no suffix is added.
                 If registryKey.GetValue("MinorVersion") <> "" Then
                     version = version & " (" & registryKey.GetValue("MinorVersion") & ")"
                 End If
+                registryKey.Close()
                 result = version
             Catch ex As Exception
-                ' Any missing key or value ends here, and the caller still adds its node with an
-                ' empty version.
+                ' A missing Internet Settings key ends here, and the caller still adds its node
+                ' with an empty version.
                 Return ""
             End Try
             Return result
@@ -83,7 +85,7 @@ Partial Module HardwareReport
             Dim result As String
             Try
                 Dim str As String = ""
-                Dim installedVersion As Byte() = CType(Registry.LocalMachine.OpenSubKey("SOFTWARE\MICROSOFT\DirectX").GetValue("InstalledVersion"), Byte())
+                Dim installedVersion As Byte() = CType(Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\MICROSOFT\DirectX", "InstalledVersion", Nothing), Byte())
                 Dim firstIndex As Byte = CByte(LBound(installedVersion, 1))
                 Dim lastIndex As Byte = CByte(UBound(installedVersion, 1))
                 ' The index is a Byte, and each nonzero byte is appended as its decimal value
@@ -94,7 +96,7 @@ Partial Module HardwareReport
                         str &= CStr(installedVersion(i))
                     End If
                 Next
-                str = str & " (" & Registry.LocalMachine.OpenSubKey("SOFTWARE\MICROSOFT\DirectX").GetValue("Version") & ")"
+                str = str & " (" & Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\MICROSOFT\DirectX", "Version", Nothing) & ")"
                 result = "DirectX " & str
             Catch ex As Exception
                 Return ""

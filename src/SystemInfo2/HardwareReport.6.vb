@@ -52,15 +52,16 @@ Partial Module HardwareReport
 
             ' If this key is missing, OpenSubKey returns Nothing. GetValue then throws, and the
             ' Catch leaves the method without adding a DevicePath node.
-            Dim device As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion")
-            Try
-                Dim folder As String = device.GetValue("DevicePath", "")
-                If folder <> "" Then
-                    treeView.Nodes.Add(New TreeNode("DevicePath".PadRight(25) & folder, 0, 0))
-                End If
-            Catch
-                Exit Sub
-            End Try
+            Using device As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion")
+                Try
+                    Dim folder As String = device.GetValue("DevicePath", "")
+                    If folder <> "" Then
+                        treeView.Nodes.Add(New TreeNode("DevicePath".PadRight(25) & folder, 0, 0))
+                    End If
+                Catch
+                    Exit Sub
+                End Try
+            End Using
         End Sub
 
         Public Sub AddEnvironmentNodes(ByVal treeView As TreeView)

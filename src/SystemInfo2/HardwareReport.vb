@@ -23,10 +23,11 @@ Partial Module HardwareReport
                 _currentImage = _pendingEntries(index).Substring(_pendingEntries(index).LastIndexOf("@") + 1)
                 parentNode.Nodes.Add(New TreeNode(_currentText, _currentImage, _currentImage))
             Next
-            ' Skipped when any entry fails to parse, so the queue keeps every entry even though
-            ' the earlier ones were already added as nodes.
             _pendingEntries.Clear()
         Catch
+            ' An entry that fails to parse ends the loop; the queue is still emptied, so the
+            ' entries already added as nodes are not added again by the next call.
+            _pendingEntries.Clear()
         End Try
 
     End Sub
