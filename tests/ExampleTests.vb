@@ -25,32 +25,38 @@ Public Class ExampleTests
 
     <Fact>
     Public Sub BenchmarkListsReadyFixedDrivesAndMeasuresEachWayAndAllCanBeCancelled()
-        Run(Sub()
-                Using form As New SystemInfo.frmDiskBenchmark
-                    form.Show()
-                    Dim drives As ComboBox = CType(Member(form, "cmbDriveLetters"), ComboBox)
-                    Dim ready As String() = IO.DriveInfo.GetDrives().Where(Function(d) d.IsReady AndAlso d.DriveType = IO.DriveType.Fixed).Select(Function(d) d.Name).ToArray()
-                    Assert.Equal(ready.Length, drives.Items.Count)
-                    Assert.Equal("/(WDC WD10EZEX)/", drives.SelectedValue)
-                    CType(Member(form, "cmbFileSize"), ComboBox).SelectedItem = "10MB"
-                    CType(Member(form, "cmbRepeat"), ComboBox).SelectedItem = "1"
-                    For Each way As String() In {({"btnXSeq", "lblSeqRead", "lblSeqWrite"}), ({"btnx512K", "lbl512KRead", "lbl512KWrite"}), ({"btnx4K", "lbl4KRead", "lbl4KWrite"})}
-                        Click(form, way(0))
+        ' As Windows does under a debugger: a control touched from another thread throws.
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            Run(Sub()
+                    Using form As New SystemInfo.frmDiskBenchmark
+                        form.Show()
+                        Dim drives As ComboBox = CType(Member(form, "cmbDriveLetters"), ComboBox)
+                        Dim ready As String() = IO.DriveInfo.GetDrives().Where(Function(d) d.IsReady AndAlso d.DriveType = IO.DriveType.Fixed).Select(Function(d) d.Name).ToArray()
+                        Assert.Equal(ready.Length, drives.Items.Count)
+                        Assert.Equal("/(WDC WD10EZEX)/", drives.SelectedValue)
+                        CType(Member(form, "cmbFileSize"), ComboBox).SelectedItem = "10MB"
+                        CType(Member(form, "cmbRepeat"), ComboBox).SelectedItem = "1"
+                        For Each way As String() In {({"btnXSeq", "lblSeqRead", "lblSeqWrite"}), ({"btnx512K", "lbl512KRead", "lbl512KWrite"}), ({"btnx4K", "lbl4KRead", "lbl4KWrite"})}
+                            Click(form, way(0))
+                            WaitForBenchmark(form)
+                            Assert.True(Double.Parse(Speed(form, way(1))) > 0, way(1))
+                            Assert.True(Double.Parse(Speed(form, way(2))) > 0, way(2))
+                        Next
+                        Click(form, "btnXAll")
                         WaitForBenchmark(form)
-                        Assert.True(Double.Parse(Speed(form, way(1))) > 0, way(1))
-                        Assert.True(Double.Parse(Speed(form, way(2))) > 0, way(2))
-                    Next
-                    Click(form, "btnXAll")
-                    WaitForBenchmark(form)
-                    Assert.True(Double.Parse(Speed(form, "lbl4KWrite")) > 0)
-                    Click(form, "btnXAll")
-                    Click(form, "btnXAll")
-                    WaitForBenchmark(form)
-                    Assert.True(Double.Parse(Speed(form, "lblSeqRead")) > 0)
-                    Assert.Equal("", Speed(form, "lbl512KRead"))
-                    Assert.Equal("All", CType(Member(form, "btnXAll"), Button).Text)
-                End Using
-            End Sub)
+                        Assert.True(Double.Parse(Speed(form, "lbl4KWrite")) > 0)
+                        Click(form, "btnXAll")
+                        Click(form, "btnXAll")
+                        WaitForBenchmark(form)
+                        Assert.True(Double.Parse(Speed(form, "lblSeqRead")) > 0)
+                        Assert.Equal("", Speed(form, "lbl512KRead"))
+                        Assert.Equal("All", CType(Member(form, "btnXAll"), Button).Text)
+                    End Using
+                End Sub)
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
     End Sub
 
     <Fact>

@@ -41,6 +41,11 @@ Public Class ProductKeyTests
                               "  Product ID: 82503-OEM-0000011-00000"}, window.Lines())
                 Assert.Equal({1, 5}, window.Details.Nodes.Cast(Of TreeNode).Select(Function(n) n.ImageIndex))
                 Assert.True(CType(Member(window.Form, "BICWPK"), DevComponents.DotNetBar.ButtonItem).Visible)
+                Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft", False)
+                window.SelectCategory("microsoftkey")
+                Assert.Empty(window.Lines())
+                ' The details tree paints again: Mono counts BeginUpdate calls not yet ended here.
+                Assert.Equal(0, CInt(Member(window.Details, "update_stack")))
             End Sub)
     End Sub
 

@@ -182,17 +182,21 @@ Partial Module Module1
                     i += 1
                 End If
             Next
-            If i > 9 Then
+            If i > 1 Then
                 objTreeNode1 = New TreeNode("网络适配器", 5, 5)
                 TreeViewName.Nodes.Add(objTreeNode1)
                 For Each objItem In colItems
                     ' Uses image index 5, the same as the graphics card node.
-                    ObjAL.Add(objItem.NetConnectionID & " - " & objItem.Name & " (" & GetNetworkStatus(objItem.NetConnectionStatus) & ")" & "@5")
+                    If objItem.NetConnectionID <> "" Then
+                        ObjAL.Add(objItem.NetConnectionID & " - " & objItem.Name & " (" & GetNetworkStatus(objItem.NetConnectionStatus) & ")" & "@5")
+                    End If
                     AddChildNodeValue(objTreeNode1)
                 Next
-            ElseIf i = 9 Then
+            ElseIf i = 1 Then
                 For Each objItem In colItems
-                    TreeViewName.Nodes.Add(New TreeNode("网络适配器：" & objItem.NetConnectionID & " - " & objItem.Name & " (" & GetNetworkStatus(objItem.NetConnectionStatus) & ")", 5, 5))
+                    If objItem.NetConnectionID <> "" Then
+                        TreeViewName.Nodes.Add(New TreeNode("网络适配器：" & objItem.NetConnectionID & " - " & objItem.Name & " (" & GetNetworkStatus(objItem.NetConnectionStatus) & ")", 5, 5))
+                    End If
                 Next
             End If
 

@@ -49,8 +49,10 @@ Partial Module Module1
                 ' keep each group ahead of its own call.
                 AddChildNodeValue(objTreeNode2)
                 ' Size is in bytes. For example, 500107862016 / 1024 / 1024 ≈ 476940.02, which
-                ' CInt rounds to 476940 MB.
-                objTreeNode3 = New TreeNode("容量： " & CInt(objItem.Size / 1024 / 1024) & " MB", 6, 6)
+                ' CInt rounds to 476940 MB. The node is made first, so a disk that reports no size
+                ' keeps its own capacity node, without a value, for the geometry below.
+                objTreeNode3 = New TreeNode("容量： ", 6, 6)
+                objTreeNode3.Text &= CInt(objItem.Size / 1024 / 1024) & " MB"
                 objTreeNode2.Nodes.Add(objTreeNode3)
                 ObjAL.Add("磁头数： " & objItem.TotalHeads & "@1")
                 ObjAL.Add("磁道数： " & objItem.TotalTracks & "@1")

@@ -159,12 +159,14 @@ Partial Module Module1
             TreeViewName.Nodes.Add(New TreeNode("IE 信息： " & getIEVersion(), 5, 5))
             TreeViewName.Nodes.Add(New TreeNode("DirectX信息： " & getDXVersion(), 6, 6))
             ' TickCount is the number of milliseconds since the system started. For example,
-            ' 90061000 ms shows as 1天1小时1分1秒.
-            Dim Nod As TimeSpan = TimeSpan.FromMilliseconds(Environment.TickCount)
+            ' 90061000 ms shows as 1天1小时1分1秒. It turns negative after about 24.9 days, so it is
+            ' read as unsigned, which counts to about 49.7 days.
+            Dim Nod As TimeSpan = TimeSpan.FromMilliseconds(Environment.TickCount And &HFFFFFFFFL)
             TreeViewName.Nodes.Add(New TreeNode("系统已运行：" & Nod.Days & "天" & Nod.Hours & "小时" & Nod.Minutes & "分" & Nod.Seconds & "秒", 4, 4))
             '上次关机时间
             CSKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Windows")
             CSDate = CSKey.GetValue("ShutdownTime", "")
+            CSKey.Close()
             ' ShutdownTime is read as FILETIME ticks, which count 100 ns units from 1601-01-01
             ' UTC. CL starts at DateTime.MinValue (year 1), so the ticks are added first and the
             ' base is then moved forward 1600 years. A value of 0 gives 1601-01-01 00:00.
@@ -179,7 +181,7 @@ Partial Module Module1
         'IE 版本
         Private Function getIEVersion() As String
             Try
-                getIEVersion = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Internet Explorer").GetValue("Version")
+                getIEVersion = Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Internet Explorer", "Version", Nothing)
                 Dim getIEVersionMV As Microsoft.Win32.RegistryKey
                 getIEVersionMV = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Internet Settings")
                 ' VB compares Nothing as equal to "", so a missing MinorVersion adds no
@@ -187,6 +189,7 @@ Partial Module Module1
                 If getIEVersionMV.GetValue("MinorVersion") <> "" Then
                     getIEVersion = getIEVersion & " (" & getIEVersionMV.GetValue("MinorVersion") & ")"
                 End If
+                getIEVersionMV.Close()
                 Return getIEVersion
             Catch
                 Return ""
@@ -198,7 +201,7 @@ Partial Module Module1
                 Dim i As Byte
                 Dim bVals() As Byte
                 Dim Vals As String = ""
-                bVals = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\MICROSOFT\DirectX").GetValue("InstalledVersion")
+                bVals = Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\MICROSOFT\DirectX", "InstalledVersion", Nothing)
                 ' Nonzero bytes are joined as decimal numbers with no separator. For example,
                 ' bytes {4,0,9,0} give "49".
                 For i = LBound(bVals) To UBound(bVals)
@@ -207,7 +210,7 @@ Partial Module Module1
                     End If
                 Next
                 ' A missing Version value concatenates as empty and leaves " ()".
-                Vals = Vals & " (" & Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\MICROSOFT\DirectX").GetValue("Version") & ")"
+                Vals = Vals & " (" & Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\MICROSOFT\DirectX", "Version", Nothing) & ")"
                 Return "DirectX " & Vals
             Catch
                 Return ""

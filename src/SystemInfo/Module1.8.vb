@@ -53,6 +53,7 @@ Partial Module Module1
             If str <> "" Then
                 TreeViewName.Nodes.Add(New TreeNode(("墙纸 -- " + str), 0, 0))
             End If
+            objRegKey.Close()
             objRegKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\INTEL\InfInst")
             ' OpenSubKey returns Nothing when the key does not exist, so this key is read only
             ' when present.
@@ -61,6 +62,7 @@ Partial Module Module1
                 If str <> "" Then
                     TreeViewName.Nodes.Add(New TreeNode(("INF -- " + str), 0, 0))
                 End If
+                objRegKey.Close()
             End If
             objRegKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\User Shell Folders")
             ' GetValue with a default returns "" when the value name is absent, and it expands
@@ -78,6 +80,7 @@ Partial Module Module1
             If str <> "" Then
                 TreeViewName.Nodes.Add(New TreeNode(("打印机 -- " + str), 0, 0))
             End If
+            objRegKey.Close()
         End Sub
 
         Public Sub GetDesktop(ByVal TreeViewName As TreeView)

@@ -230,17 +230,22 @@ Public Class frmDiskBenchmark
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim tester As New Benchmark.Benchmark(cmbDriveLetters.SelectedValue.ToString)
+        ' This runs on the worker's thread, so the controls are read and changed through Invoke,
+        ' on the thread that made them; only the timed runs stay here.
+        Dim tester As Benchmark.Benchmark = Nothing
+        Me.Invoke(Sub()
+                      tester = New Benchmark.Benchmark(cmbDriveLetters.SelectedValue.ToString)
 
-        ' Only "100MB" and "10MB" are offered, so one branch always matches.
-        If cmbFileSize.SelectedValue.ToString = "100MB" Then
-            tester.FileSize = Benchmark.FileSize.file_100_MB
-        ElseIf cmbFileSize.SelectedValue.ToString = "10MB" Then
-            tester.FileSize = Benchmark.FileSize.file_10_MB
-        End If
+                      ' Only "100MB" and "10MB" are offered, so one branch always matches.
+                      If cmbFileSize.SelectedValue.ToString = "100MB" Then
+                          tester.FileSize = Benchmark.FileSize.file_100_MB
+                      ElseIf cmbFileSize.SelectedValue.ToString = "10MB" Then
+                          tester.FileSize = Benchmark.FileSize.file_10_MB
+                      End If
 
-        ' The repeat text converts directly, "5" becomes 5.
-        tester.AmountOfRepeats = Convert.ToUInt32(cmbRepeat.SelectedValue)
+                      ' The repeat text converts directly, "5" becomes 5.
+                      tester.AmountOfRepeats = Convert.ToUInt32(cmbRepeat.SelectedValue)
+                  End Sub)
 
         If checkAll OrElse checkSeq Then
             Call SeqReadWrite(tester)
@@ -250,7 +255,7 @@ Public Class frmDiskBenchmark
         ' finish.
         If BackgroundWorker1.CancellationPending Then
             e.Cancel = True
-            btnXAll.Enabled = True
+            Me.Invoke(Sub() btnXAll.Enabled = True)
             Exit Sub
         End If
 
@@ -261,7 +266,7 @@ Public Class frmDiskBenchmark
 
         If BackgroundWorker1.CancellationPending Then
             e.Cancel = True
-            btnXAll.Enabled = True
+            Me.Invoke(Sub() btnXAll.Enabled = True)
             Exit Sub
         End If
 
@@ -273,65 +278,77 @@ Public Class frmDiskBenchmark
     End Sub
 
     Private Sub SeqReadWrite(ByVal tester As Benchmark.Benchmark)
-        lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeBenchmarking)
-        lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeBenchmarking)
+        Me.Invoke(Sub()
+                      lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeBenchmarking)
+                      lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeBenchmarking)
 
-        lblSeqRead.Text = str3 & "..."
-        lblSeqWrite.Text = str3 & "..."
+                      lblSeqRead.Text = str3 & "..."
+                      lblSeqWrite.Text = str3 & "..."
 
-        ' Lets the "Benchmarking..." text paint before the blocking Run call.
-        Application.DoEvents()
+                      ' Lets the "Benchmarking..." text paint before the blocking Run call.
+                      Application.DoEvents()
+                  End Sub)
 
         tester.WayToGo = Benchmark.BenchmarkWay.Sequential
         Dim result As Benchmark.TestResult = tester.Run()
 
-        lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
-        lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+        Me.Invoke(Sub()
+                      lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+                      lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
 
-        ' Two decimals, so 123.456 MB/s shows as "123.46".
-        lblSeqRead.Text = Format(result.ReadSpeedMBps, "0.00")
-        lblSeqWrite.Text = Format(result.WriteSpeedMBps, "0.00")
-        Application.DoEvents()
+                      ' Two decimals, so 123.456 MB/s shows as "123.46".
+                      lblSeqRead.Text = Format(result.ReadSpeedMBps, "0.00")
+                      lblSeqWrite.Text = Format(result.WriteSpeedMBps, "0.00")
+                      Application.DoEvents()
+                  End Sub)
     End Sub
 
     Private Sub _512KReadWrite(ByVal tester As Benchmark.Benchmark)
-        lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, 11)
-        lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, 11)
+        Me.Invoke(Sub()
+                      lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, 11)
+                      lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, 11)
 
-        lbl512KRead.Text = str3 & "..."
-        lbl512KWrite.Text = str3 & "..."
-        Application.DoEvents()
+                      lbl512KRead.Text = str3 & "..."
+                      lbl512KWrite.Text = str3 & "..."
+                      Application.DoEvents()
+                  End Sub)
 
         ' The block size is given in bytes: 512 * 1024 = 524288.
         tester.WayToGo = 512 * 1024
         Dim result As Benchmark.TestResult = tester.Run()
 
-        lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
-        lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+        Me.Invoke(Sub()
+                      lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+                      lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
 
-        lbl512KRead.Text = Format(result.ReadSpeedMBps, "0.00")
-        lbl512KWrite.Text = Format(result.WriteSpeedMBps, "0.00")
-        Application.DoEvents()
+                      lbl512KRead.Text = Format(result.ReadSpeedMBps, "0.00")
+                      lbl512KWrite.Text = Format(result.WriteSpeedMBps, "0.00")
+                      Application.DoEvents()
+                  End Sub)
     End Sub
 
     Private Sub _4KReadWrite(ByVal tester As Benchmark.Benchmark)
-        lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeBenchmarking)
-        lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeBenchmarking)
+        Me.Invoke(Sub()
+                      lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeBenchmarking)
+                      lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeBenchmarking)
 
-        lbl4KRead.Text = str3 & "..."
-        lbl4KWrite.Text = str3 & "..."
-        Application.DoEvents()
+                      lbl4KRead.Text = str3 & "..."
+                      lbl4KWrite.Text = str3 & "..."
+                      Application.DoEvents()
+                  End Sub)
 
         ' 4 * 1024 = 4096 bytes per block.
         tester.WayToGo = 4 * 1024
         Dim result As Benchmark.TestResult = tester.Run()
 
-        lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
-        lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+        Me.Invoke(Sub()
+                      lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeResult, FontStyle.Bold)
+                      lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeResult, FontStyle.Bold)
 
-        lbl4KRead.Text = Format(result.ReadSpeedMBps, "0.00")
-        lbl4KWrite.Text = Format(result.WriteSpeedMBps, "0.00")
-        Application.DoEvents()
+                      lbl4KRead.Text = Format(result.ReadSpeedMBps, "0.00")
+                      lbl4KWrite.Text = Format(result.WriteSpeedMBps, "0.00")
+                      Application.DoEvents()
+                  End Sub)
     End Sub
 
     ''' <summary>
@@ -340,6 +357,10 @@ Public Class frmDiskBenchmark
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         'finished
+        ' A run that failed, for example on a drive that can't be written, says so here.
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+        End If
         btnXAll.Text = str1
         btnXAll.Tag = "btnxAll"
 

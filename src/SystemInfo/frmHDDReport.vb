@@ -70,8 +70,8 @@ Public Class frmHDDReport
             Dim attrib As Smart = a.Value
             If attrib.HasData Then
                 ' Ideal matches this exact text against its Case labels, so this format and those
-                ' labels must agree.
-                Dim strID As String = String.Format("{0:00}", a.Key)
+                ' labels must agree: two hex digits, as 10 gives "0A" and 194 gives "C2".
+                Dim strID As String = String.Format("{0:X2}", a.Key)
                 Dim parentNode As New DevComponents.AdvTree.Node(strID)
                 parentNode.Cells.Add(New DevComponents.AdvTree.Cell(attrib.Attribute))
 

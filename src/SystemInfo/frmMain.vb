@@ -300,14 +300,17 @@ Public Class frmMain
             If e.Node.Tag.ToString = "license" Then
                 Dim myfrmViewLicense As New frmViewLicense
                 myfrmViewLicense.ShowDialog()
+                myfrmViewLicense.Dispose()
                 Exit Sub
             ElseIf e.Node.Tag.ToString = "report" Then
                 Dim myfrmReport As New frmReport
                 myfrmReport.ShowDialog()
+                myfrmReport.Dispose()
                 Exit Sub
             ElseIf e.Node.Tag.ToString = "externalipaddress" Then
                 Dim myfrmExternalIPAddress As New frmExternalIPAddress
                 myfrmExternalIPAddress.ShowDialog()
+                myfrmExternalIPAddress.Dispose()
                 Exit Sub
             End If
         Catch ex As Exception
@@ -420,8 +423,8 @@ Public Class frmMain
             End If
 
             tvDetails.EndUpdate()
-            ' If a populate call added no nodes, Item(0) throws. The empty Catch swallows that,
-            ' and the wait form is still closed below.
+            ' If a populate call added no nodes, Item(0) throws. The Catch swallows that, and the
+            ' wait form is still closed below.
             tvDetails.SelectedNode = tvDetails.Nodes.Item(0)
 
             ' The collapse button's state follows whether the first root node ended up expanded.
@@ -431,6 +434,9 @@ Public Class frmMain
                 Me.Change_btiCollapse2(True)
             End If
         Catch
+            ' A failure before the EndUpdate above would leave the tree no longer repainting.
+            ' After it, this one does nothing.
+            tvDetails.EndUpdate()
         End Try
         ' This is outside the Try, so the wait form closes whether or not populating failed.
         openWait.Close()

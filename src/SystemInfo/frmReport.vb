@@ -9,6 +9,7 @@ Public Class frmReport
             ' perfmon displays the report itself, so no file is opened afterwards.
             ps.Start()
             ps.WaitForExit()
+            ps.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -26,11 +27,12 @@ Public Class frmReport
             ' Blocks the UI thread until powercfg exits, so the report file is complete before it
             ' is opened below.
             ps.WaitForExit()
+            ps.Dispose()
 
             System.Threading.Thread.Sleep(1000)
 
             ' Opens the HTML report with whatever program the system associates with .html files.
-            Process.Start(strmyFilePath)
+            Process.Start(strmyFilePath)?.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -46,9 +48,10 @@ Public Class frmReport
             ps.StartInfo.Arguments = "batteryreport /output """ & strmyFilePath & """ /Duration 14"
             ps.Start()
             ps.WaitForExit()
+            ps.Dispose()
 
             System.Threading.Thread.Sleep(1000)
-            Process.Start(strmyFilePath)
+            Process.Start(strmyFilePath)?.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

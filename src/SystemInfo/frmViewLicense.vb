@@ -12,6 +12,7 @@ Public Class frmViewLicense
             ' and runs it with its associated host.
             ps.Start()
             ps.WaitForExit()
+            ps.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -29,6 +30,7 @@ Public Class frmViewLicense
             ps.StartInfo.Arguments = "-xpr"
             ps.Start()
             ps.WaitForExit()
+            ps.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
