@@ -127,7 +127,7 @@ Partial Module Module_GetInformation
                 AddNode1(AdvTreeName, str98, Nothing, "", True)
                 colItems = objWMI.ExecQuery(_Win32_Physicalmedia)
                 For Each objItem In colItems
-                    AddNode2(objItem.Name & _commaspace & objItem.Model.ToString & _closedparenthesis)
+                    AddNode2(objItem.Name & _commaspace & objItem.Model & _closedparenthesis)
                     ObjAL.Add(str4 & ": " & objItem.Tag.ToString)
                     ObjAL.Add(str87 & ": " & objItem.Name.ToString)
                     ObjAL.Add(str99 & ": " & objItem.Description.ToString)

@@ -67,7 +67,7 @@ Partial Module Module_GetInformation
             colItems = objWMI.ExecQuery("Select * from Win32_ComputerSystemProduct")
             For Each objItem As Object In colItems
                 AddNode1(AdvTreeName, objItem.Caption, Nothing, "", True)
-                ObjAL.Add(str188 & "Windows" & FormatUnit.GetFormatedGB(objItem.UUID * 1000 * 1000) & " GB")
+                ObjAL.Add(str188 & "Windows" & objItem.UUID)
                 ObjAL.Add(str151 & "Windows" & ManagementDateTimeConverter.ToDateTime(CStr((objItem.InstallDate))))
                 ObjAL.Add(str229 & "Windows" & objItem.Vendor & """")
                 ObjAL.Add(str230 & "Windows" & objItem.Version & """")
@@ -79,12 +79,12 @@ Partial Module Module_GetInformation
             For Each objItem As Object In colItems
                 AddNode1(AdvTreeName, objItem.Caption, Nothing, "", True)
                 Dim footPrintMem As String =
-                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.TotalPhysicalMemory) * 1024 * 1024)(0) &
-                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.TotalPhysicalMemory) * 1024 * 1024)(1)
+                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.TotalPhysicalMemory))(0) &
+                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.TotalPhysicalMemory))(1)
                 ObjAL.Add(str241 & "Windows" & footPrintMem)
                 Dim noPerFootPrintMem As String =
-                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.UserModePhysicalMemory) * 1024 * 1024)(0) &
-                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.UserModePhysicalMemory) * 1024 * 1024)(1)
+                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.UserModePhysicalMemory))(0) &
+                    FormatUnit.FormatBytes(Convert.ToInt64(objItem.UserModePhysicalMemory))(1)
                 ObjAL.Add(str242 & "Windows" & noPerFootPrintMem)
                 ObjAL.Add(str151 & "Windows" & ManagementDateTimeConverter.ToDateTime(CStr((objItem.InstallDate))))
                 ObjAL.Add(str53 & "Windows" & objItem.Name)

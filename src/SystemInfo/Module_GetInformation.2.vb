@@ -53,7 +53,7 @@ Partial Module Module_GetInformation
         If Href <> "" Then
             str = "<a id='" & ItemName & "' " & "href=""" & Href & """>" & ItemCaption & "</a>"
         Else
-            str = "<a id='" & ItemName & """>" & ItemCaption & "</a>"
+            str = "<a id='" & ItemName & "'>" & ItemCaption & "</a>"
         End If
         node1 = New DevComponents.AdvTree.Node(str)
         If image IsNot Nothing Then
@@ -90,7 +90,7 @@ Partial Module Module_GetInformation
         If Href <> "" Then
             str = "<a id='" & ItemName & "' " & "href=""" & Href & """>" & ItemCaption & "</a>"
         Else
-            str = "<a id='" & ItemName & """>" & ItemCaption & "</a>"
+            str = "<a id='" & ItemName & "'>" & ItemCaption & "</a>"
         End If
         node2 = New DevComponents.AdvTree.Node(str)
         If image IsNot Nothing Then

@@ -181,20 +181,20 @@ Partial Module Module_GetInformation
             i = 0
             colItems = objWMI.ExecQuery("SELECT * From Win32_NetworkAdapter")
             For Each objItem In colItems
-                ' Only adapters with a non-empty MACAddress are counted, but the loops below walk
-                ' every adapter in the collection.
+                ' Only adapters with a non-empty MACAddress are counted, and only they are listed
+                ' below.
                 If objItem.MACAddress <> "" Then i += CByte(1)
             Next
-            If i > 9 Then
+            If i > 1 Then
                 AddNode2(str16)
                 For Each objItem In colItems
-                    ObjAL.Add(CStr(objItem.MACAddress & "" & objItem.Name & "" & GetNetworkStatus(CType(objItem.NetEnabled, Byte)) & ""))
+                    If objItem.MACAddress <> "" Then ObjAL.Add(CStr(objItem.MACAddress & "" & objItem.Name & "" & GetNetworkStatus(CType(objItem.NetEnabled, Byte)) & ""))
                     AddChildNodeValue(node2)
                     Application.DoEvents()
                 Next
-            ElseIf i = 9 Then
+            ElseIf i = 1 Then
                 For Each objItem In colItems
-                    AddNode2(CStr(str16 & "" & objItem.MACAddress & "" & objItem.Name & "" & GetNetworkStatus(CType(objItem.NetEnabled, Byte)) & ""))
+                    If objItem.MACAddress <> "" Then AddNode2(CStr(str16 & "" & objItem.MACAddress & "" & objItem.Name & "" & GetNetworkStatus(CType(objItem.NetEnabled, Byte)) & ""))
                     Application.DoEvents()
                 Next
             End If
@@ -226,14 +226,16 @@ Partial Module Module_GetInformation
                     ObjAL.Add(CStr(str22 & "" & CStr(objItem.TotalPhysicalMemory)))
                     ObjAL.Add(CStr(str23 & "" & CStr(objItem.NumberOfProcessors)))
                     ObjAL.Add(CStr(str24 & "" & CStr(objItem.NumberOfLogicalProcessors)))
-                    ObjAL.Add(CStr(str25 & "" & GetDeviceErrorCode(CStr(objItem.SystemType))))
+                    ObjAL.Add(CStr(str25 & "" & CStr(objItem.SystemType)))
                     AddChildNodeValue(node2)
                     Application.DoEvents()
                 Next
             End If
             ' One top-level node is made per partition in this pass. The detail values are added
-            ' afterwards in a second pass over the same collection.
+            ' afterwards in a second pass over the same collection, each under its own partition's
+            ' node, counted from the first one.
             colItems = objWMI.ExecQuery("SELECT * From Win32_DiskPartition")
+            Dim partitionNode As Integer = AdvTreeName.Nodes.Count
             For Each objItem In colItems
                 AddNode1(AdvTreeName, CStr(str26 & "" & str27 & "" & objItem.Description & ""), Nothing, "", True)
                 Application.DoEvents()
@@ -246,7 +248,8 @@ Partial Module Module_GetInformation
                 ObjAL.Add(CStr(str30 & "" & objItem.Name))
                 ObjAL.Add(CStr(str31 & "" & objItem.DeviceID))
                 ObjAL.Add(CStr(str32 & "" & objItem.VolumeName))
-                AddChildNodeValue(node1)
+                AddChildNodeValue(AdvTreeName.Nodes(partitionNode))
+                partitionNode += 1
                 Application.DoEvents()
             Next
         End Sub

@@ -26,7 +26,7 @@ Partial Module Module_GetInformation
                 ObjAL.Add(str114 & x("30b2681205b05438f77957b1b8543250") & objItem.CurrentHorizontalResolution & x("3deca4b5ee834c1f8f56d6b6b2245454") & objItem.CurrentVerticalResolution & x("a56d77291de04048a637b9c9c113a0cf")) 'Resolucion Actual
                 ObjAL.Add(str115 & x("30b2681205b05438f77957b1b8543250") & objItem.DriverVersion) 'Driver Version
                 ObjAL.Add(str116 & x("30b2681205b05438f77957b1b8543250") & objItem.VideoProcessor) 'VideoProcessor
-                ObjAL.Add(str117 & x("30b2681205b05438f77957b1b8543250") & Management.ManagementDateTimeConverter.ToDateTime(objItem.InstalledDisplayDrivers)) 'InstalledDisplayDrivers
+                ObjAL.Add(str117 & x("30b2681205b05438f77957b1b8543250") & objItem.InstalledDisplayDrivers) 'InstalledDisplayDrivers
                 ObjAL.Add(str23 & x("30b2681205b05438f77957b1b8543250") & objItem.PNPDeviceID) 'PNPDeviceID
                 ' A missing VideoArchitecture becomes 0 and falls to Case Else.
                 ObjAL.Add(str118 & x("30b2681205b05438f77957b1b8543250") & GetVideoArchitecture(CUShort(objItem.VideoArchitecture))) 'VideoArchitecture

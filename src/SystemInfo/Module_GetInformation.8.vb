@@ -101,7 +101,8 @@ Partial Module Module_GetInformation
                         Application.DoEvents()
                     Next
 
-                    colItems1 = objWMI.ExecQuery("SELECT * FROM Win32_PhysicalMemoryArray WHERE DeviceID = '" & EscapeWql(objItem.DeviceLocator) & "'")
+                    ' The array that holds this module, found through Win32_PhysicalMemoryLocation.
+                    colItems1 = objWMI.ExecQuery("ASSOCIATORS OF {Win32_PhysicalMemory.Tag='" & EscapeWql(objItem.Tag) & "'} WHERE ResultClass = Win32_PhysicalMemoryArray")
                     For Each objItem1 As Object In colItems1
                         ObjAL.Add(str234 & "" & objItem1.MemoryDevices)
                         ObjAL.Add(str235 & "" & objItem1.MaxCapacity)

@@ -139,6 +139,9 @@ Partial Module Module_GetInformation
                 Application.DoEvents()
             Next
             AddNode1(AdvTreeName, str149 & " : " & Environment.UserName, Nothing, "", False)
+            ' The install date below is read from the operating system, before the loop that
+            ' follows reuses objItem.
+            Dim operatingSystem As Object = objItem
 
             colItems = objWMI.ExecQuery("Select * from Win32_ComputerSystem")
             For Each objItem In colItems
@@ -152,7 +155,7 @@ Partial Module Module_GetInformation
                 Application.DoEvents()
             Next
 
-            AddNode1(AdvTreeName, str151 & " : " & ManagementDateTimeConverter.ToDateTime(objItem.InstallDate), Nothing, "", False)
+            AddNode1(AdvTreeName, str151 & " : " & ManagementDateTimeConverter.ToDateTime(operatingSystem.InstallDate), Nothing, "", False)
 
             colItems = objWMI.ExecQuery("Select * from Win32_BootConfiguration")
             For Each objItem In colItems
@@ -163,17 +166,20 @@ Partial Module Module_GetInformation
             AddNode1(AdvTreeName, str153 & " : " & GetIEVersion(), Nothing, "", False)
 
             Dim binDataArray As Byte() = REG_BINARY_GetValue(Registry.LocalMachine, "System\WPA\TabletPC", "InstallDate", Nothing)
-            Dim datNextTicks As DateTime
-            ' The first 8 bytes are read as a 64-bit count of 100-nanosecond intervals. DateTime
-            ' ticks use the same unit, so they can be added directly to the zero date 0001-01-01.
-            datNextTicks = datNextTicks.AddTicks(BitConverter.ToInt64(binDataArray, 0))
-            ' The registry count starts at 1601-01-01, not 0001-01-01, so the 1600-year gap is
-            ' added afterwards. For example, a stored 0 becomes 1601-01-01 00:00.
-            datNextTicks = datNextTicks.AddYears(1600)
-            ' Kind is Unspecified here, so ToLocalTime treats the value as UTC and shifts it by
-            ' the local offset.
-            datNextTicks = datNextTicks.ToLocalTime()
-            AddNode1(AdvTreeName, str154 & " : " & datNextTicks.ToString(), Nothing, "", False)
+            ' Without the value there is no date to show.
+            If binDataArray IsNot Nothing Then
+                Dim datNextTicks As DateTime
+                ' The first 8 bytes are read as a 64-bit count of 100-nanosecond intervals. DateTime
+                ' ticks use the same unit, so they can be added directly to the zero date 0001-01-01.
+                datNextTicks = datNextTicks.AddTicks(BitConverter.ToInt64(binDataArray, 0))
+                ' The registry count starts at 1601-01-01, not 0001-01-01, so the 1600-year gap is
+                ' added afterwards. For example, a stored 0 becomes 1601-01-01 00:00.
+                datNextTicks = datNextTicks.AddYears(1600)
+                ' Kind is Unspecified here, so ToLocalTime treats the value as UTC and shifts it by
+                ' the local offset.
+                datNextTicks = datNextTicks.ToLocalTime()
+                AddNode1(AdvTreeName, str154 & " : " & datNextTicks.ToString(), Nothing, "", False)
+            End If
 
             Dim strSystemPath As String = Environment.SystemDirectory & "\rundll32.exe"
             ' This overload also passes the "System2" key and the file path, along with the text
