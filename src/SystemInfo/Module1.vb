@@ -18,7 +18,8 @@ Partial Module Module1
     Private Sub AddChildNodeValue(ByVal ParentNode As TreeNode)
         Try
             ' The Byte counter caps this at 256 entries; any exception lands in the empty Catch,
-            ' skipping later entries and the Clear.
+            ' skipping later entries. The Clear after the Try still runs, so the entries already
+            ' added are not added again by the next call.
             For i = 0 To ObjAL.Count - 1
                 ' The entry ends in "@" and the image number, so the text may hold "@" itself, as
                 ' volume labels and share names can.
@@ -27,8 +28,8 @@ Partial Module Module1
                 imageID = ObjAL(i).Substring(ObjAL(i).LastIndexOf("@") + 1)
                 ParentNode.Nodes.Add(New TreeNode(value, imageID, imageID))
             Next
-            ObjAL.Clear()
         Catch : End Try
+        ObjAL.Clear()
     End Sub
 
     Partial Public Class GetHardwareInfo

@@ -23,12 +23,11 @@ Partial Module HardwareReport
                 _currentImage = _pendingEntries(index).Substring(_pendingEntries(index).LastIndexOf("@") + 1)
                 parentNode.Nodes.Add(New TreeNode(_currentText, _currentImage, _currentImage))
             Next
-            _pendingEntries.Clear()
         Catch
-            ' An entry that fails to parse ends the loop; the queue is still emptied, so the
-            ' entries already added as nodes are not added again by the next call.
-            _pendingEntries.Clear()
         End Try
+        ' An entry that fails to parse ends the loop. The queue is emptied after the Try either
+        ' way, so the entries already added as nodes are not added again by the next call.
+        _pendingEntries.Clear()
 
     End Sub
     Partial Public Class HardwareReader
