@@ -375,7 +375,7 @@ Public Class frmMain
                     reportBuilder.AddComputerSystemDetails(tvDetails)
                 Case "OS"
                     tvDetails.ImageList = OsIcons
-                    reportBuilder.AddSystemInfoNodes2(tvDetails)
+                    reportBuilder.AddOperatingSystemNodes(tvDetails)
                 Case "microsoftkey"
                     BICWPK.Visible = True
                     ' This lets the newly shown button paint before the product key nodes are
@@ -401,7 +401,7 @@ Public Class frmMain
                     reportBuilder.AddEnvironmentNodes(tvDetails)
                 Case "desktop"
                     tvDetails.ImageList = DesktopIcons
-                    reportBuilder.AddSystemInfoNodes(tvDetails)
+                    reportBuilder.AddDesktopNodes(tvDetails)
                 Case "codec"
                     tvDetails.ImageList = CodecIcons
                     reportBuilder.AddCodecNodes(tvDetails)

@@ -72,39 +72,39 @@ Partial Module HardwareReport
             ' http://msdn.microsoft.com/en-us/library/aa394224(v=VS.85).aspx
             ' Enum Win32_SystemEnvironment
             ' http://msdn.microsoft.com/en-us/library/aa394227(v=VS.85).aspx
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_Environment")
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_Environment")
             Dim envVar As Object
-            For Each envVar In CType(HardwareReport._lastSelectedItem, IEnumerable)
-                HardwareReport._rootNode = New TreeNode(CStr(envVar.Name), 0, 0)
-                treeView.Nodes.Add(HardwareReport._rootNode)
+            For Each envVar In _queryResults
+                _rootNode = New TreeNode(CStr(envVar.Name), 0, 0)
+                treeView.Nodes.Add(_rootNode)
                 ' Entries are queued in _pendingEntries and turned into children by PopulateNodes
                 ' on the node passed in. They must be queued before that call. The number after
                 ' "@" goes with each entry.
-                HardwareReport._pendingEntries.Add("Variable Value: " & envVar.VariableValue & "@1")
-                HardwareReport._pendingEntries.Add("Description: " & envVar.Description & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._rootNode)
+                _pendingEntries.Add("Variable Value: " & envVar.VariableValue & "@1")
+                _pendingEntries.Add("Description: " & envVar.Description & "@1")
+                PopulateNodes(_rootNode)
             Next
         End Sub
 
-        Public Sub AddSystemInfoNodes(ByVal treeView As TreeView)
+        Public Sub AddDesktopNodes(ByVal treeView As TreeView)
             On Error Resume Next
             Dim computer As Object
             Dim desktop As Object
 
             ' Enum Win32_ComputerSystem
             ' http://msdn.microsoft.com/en-us/library/aa394181(v=VS.85).aspx
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_ComputerSystem")
-            For Each computer In CType(HardwareReport._lastSelectedItem, IEnumerable)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_ComputerSystem")
+            For Each computer In _queryResults
                 ' Keeps the UserName of the last instance returned. It is the key used to choose a
                 ' desktop below.
-                HardwareReport._lastKey = CStr(computer.UserName)
+                _lastKey = CStr(computer.UserName)
             Next
 
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_Desktop")
-            For Each desktop In CType(HardwareReport._lastSelectedItem, IEnumerable)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_Desktop")
+            For Each desktop In _queryResults
                 ' Only the desktop whose Name equals that user name is shown. If none matches,
                 ' nothing is added.
-                If HardwareReport._lastKey = desktop.Name Then
+                If _lastKey = desktop.Name Then
 
                     treeView.Nodes.Add(New TreeNode("Icon Title Face Name: " & desktop.IconTitleFaceName, 0, 0))
                     treeView.Nodes.Add(New TreeNode("Icon Spacing: " & desktop.IconSpacing & " Pixels", 0, 0))
@@ -129,68 +129,68 @@ Partial Module HardwareReport
             On Error Resume Next
 
             Dim codec As Object
-            HardwareReport._rootNode = New TreeNode("Video Codec", 0, 0)
-            treeView.Nodes.Add(HardwareReport._rootNode)
+            _rootNode = New TreeNode("Video Codec", 0, 0)
+            treeView.Nodes.Add(_rootNode)
             ' The doubled quotes put a quoted string literal, "Video", into the WQL text.
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_CodecFile Where Group = ""Video""")
-            For Each codec In CType(HardwareReport._lastSelectedItem, IEnumerable)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_CodecFile Where Group = ""Video""")
+            For Each codec In _queryResults
                 ' Falls back to FileName when a codec has no description.
                 If codec.Description <> "" Then
-                    HardwareReport._selectedNode = New TreeNode("Name: " & codec.Description & " (v" & codec.Version & ")", 0, 0)
+                    _currentNode = New TreeNode("Name: " & codec.Description & " (v" & codec.Version & ")", 0, 0)
                 Else
-                    HardwareReport._selectedNode = New TreeNode("Name: " & codec.FileName & " (v" & codec.Version & ")", 0, 0)
+                    _currentNode = New TreeNode("Name: " & codec.FileName & " (v" & codec.Version & ")", 0, 0)
                 End If
-                HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-                HardwareReport._pendingEntries.Add("Manufacturer: " & codec.Manufacturer & "@2")
-                HardwareReport._pendingEntries.Add("File: " & codec.Caption & "@3")
+                _rootNode.Nodes.Add(_currentNode)
+                _pendingEntries.Add("Manufacturer: " & codec.Manufacturer & "@2")
+                _pendingEntries.Add("File: " & codec.Caption & "@3")
                 ' Parts 0 and 1 of the FormatBytes result are joined with no separator between
                 ' them.
-                HardwareReport._pendingEntries.Add("File Size: " & FormatUnit.FormatBytes(CLng(codec.FileSize))(0) & FormatUnit.FormatBytes(CLng(codec.FileSize))(1) & "@3")
+                _pendingEntries.Add("File Size: " & FormatUnit.FormatBytes(CLng(codec.FileSize))(0) & FormatUnit.FormatBytes(CLng(codec.FileSize))(1) & "@3")
                 ' ToDateTime converts the WMI DMTF date string to a DateTime. If the conversion
                 ' fails, On Error Resume Next skips this whole statement, so no Install Date entry
                 ' is queued.
-                HardwareReport._pendingEntries.Add("Install Date: " & ManagementDateTimeConverter.ToDateTime(codec.InstallDate) & "@4")
-                HardwareReport._pendingEntries.Add("Last Accessed: " & ManagementDateTimeConverter.ToDateTime(codec.LastAccessed) & "@4")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+                _pendingEntries.Add("Install Date: " & ManagementDateTimeConverter.ToDateTime(codec.InstallDate) & "@4")
+                _pendingEntries.Add("Last Accessed: " & ManagementDateTimeConverter.ToDateTime(codec.LastAccessed) & "@4")
+                PopulateNodes(_currentNode)
             Next
 
             ' _rootNode is reused for the audio group. The video nodes are already attached to
             ' their own root, so reassigning it does not move them.
-            HardwareReport._rootNode = New TreeNode("Audio Codec", 1, 1)
-            treeView.Nodes.Add(HardwareReport._rootNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_CodecFile Where Group = ""Audio""")
-            For Each codec In CType(HardwareReport._lastSelectedItem, IEnumerable)
+            _rootNode = New TreeNode("Audio Codec", 1, 1)
+            treeView.Nodes.Add(_rootNode)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_CodecFile Where Group = ""Audio""")
+            For Each codec In _queryResults
                 If codec.Description <> "" Then
-                    HardwareReport._selectedNode = New TreeNode("Name: " & codec.Description & " (v" & codec.Version & ")", 1, 1)
+                    _currentNode = New TreeNode("Name: " & codec.Description & " (v" & codec.Version & ")", 1, 1)
                 Else
-                    HardwareReport._selectedNode = New TreeNode("Name: " & codec.FileName & " (v" & codec.Version & ")", 1, 1)
+                    _currentNode = New TreeNode("Name: " & codec.FileName & " (v" & codec.Version & ")", 1, 1)
                 End If
-                HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-                HardwareReport._pendingEntries.Add("Manufacturer: " & codec.Manufacturer & "@2")
-                HardwareReport._pendingEntries.Add("File: " & codec.Caption & "@3")
-                HardwareReport._pendingEntries.Add("File Size: " & FormatUnit.FormatBytes(CLng(codec.FileSize))(0) & FormatUnit.FormatBytes(CLng(codec.FileSize))(1) & "@3")
-                HardwareReport._pendingEntries.Add("Install Date: " & ManagementDateTimeConverter.ToDateTime(codec.InstallDate) & "@4")
-                HardwareReport._pendingEntries.Add("Last Accessed: " & ManagementDateTimeConverter.ToDateTime(codec.LastAccessed) & "@4")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+                _rootNode.Nodes.Add(_currentNode)
+                _pendingEntries.Add("Manufacturer: " & codec.Manufacturer & "@2")
+                _pendingEntries.Add("File: " & codec.Caption & "@3")
+                _pendingEntries.Add("File Size: " & FormatUnit.FormatBytes(CLng(codec.FileSize))(0) & FormatUnit.FormatBytes(CLng(codec.FileSize))(1) & "@3")
+                _pendingEntries.Add("Install Date: " & ManagementDateTimeConverter.ToDateTime(codec.InstallDate) & "@4")
+                _pendingEntries.Add("Last Accessed: " & ManagementDateTimeConverter.ToDateTime(codec.LastAccessed) & "@4")
+                PopulateNodes(_currentNode)
             Next
         End Sub
 
         Public Sub AddEventLogNodes(ByVal treeView As TreeView)
             On Error Resume Next
             Dim logFile As Object
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_NTEventLogFile")
-            For Each logFile In CType(HardwareReport._lastSelectedItem, IEnumerable)
-                HardwareReport._rootNode = New TreeNode(CStr(logFile.LogfileName), 0, 0)
-                treeView.Nodes.Add(HardwareReport._rootNode)
-                HardwareReport._pendingEntries.Add("File: " & logFile.Name & "@1")
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_NTEventLogFile")
+            For Each logFile In _queryResults
+                _rootNode = New TreeNode(CStr(logFile.LogfileName), 0, 0)
+                treeView.Nodes.Add(_rootNode)
+                _pendingEntries.Add("File: " & logFile.Name & "@1")
                 ' Both sizes go through FormatBytes and are shown as current/max in one entry.
-                HardwareReport._pendingEntries.Add("File Size(Current/Max): " & FormatUnit.FormatBytes(CLng(logFile.FileSize))(0) & FormatUnit.FormatBytes(CLng(logFile.FileSize))(1) & "/" & _
+                _pendingEntries.Add("File Size(Current/Max): " & FormatUnit.FormatBytes(CLng(logFile.FileSize))(0) & FormatUnit.FormatBytes(CLng(logFile.FileSize))(1) & "/" & _
                             FormatUnit.FormatBytes(CLng(logFile.MaxFileSize))(0) & FormatUnit.FormatBytes(CLng(logFile.MaxFileSize))(1) & "@1")
-                HardwareReport._pendingEntries.Add("Number Of Records: " & logFile.NumberOfRecords & "@1")
-                HardwareReport._pendingEntries.Add("Last Accessed: " & ManagementDateTimeConverter.ToDateTime(logFile.LastAccessed) & "@2")
-                HardwareReport._pendingEntries.Add("Last Modified: " & ManagementDateTimeConverter.ToDateTime(logFile.LastModified) & "@2")
-                HardwareReport._pendingEntries.Add("Status: " & logFile.Status & "@3")
-                HardwareReport.PopulateNodes(HardwareReport._rootNode)
+                _pendingEntries.Add("Number Of Records: " & logFile.NumberOfRecords & "@1")
+                _pendingEntries.Add("Last Accessed: " & ManagementDateTimeConverter.ToDateTime(logFile.LastAccessed) & "@2")
+                _pendingEntries.Add("Last Modified: " & ManagementDateTimeConverter.ToDateTime(logFile.LastModified) & "@2")
+                _pendingEntries.Add("Status: " & logFile.Status & "@3")
+                PopulateNodes(_rootNode)
             Next
         End Sub
 

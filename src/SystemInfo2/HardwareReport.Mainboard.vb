@@ -199,10 +199,10 @@ Partial Module HardwareReport
             ' The same shared field holds each query's results and is overwritten by the next
             ' query. Device properties are read by name at run time, so a misspelled property name
             ' only fails when that line runs.
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_ComputerSystem")
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_ComputerSystem")
             ' Each returned instance adds its own pair of top-level nodes. Nothing here limits the
             ' count to one.
-            For Each computerSystem As Object In HardwareReport._lastSelectedItem
+            For Each computerSystem As Object In _queryResults
 
                 treeView.Nodes.Add(New TreeNode("Manufacturer: " & _
                                               computerSystem.Manufacturer, 0, 0))
@@ -211,8 +211,8 @@ Partial Module HardwareReport
 
             Next computerSystem
 
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_BaseBoard")
-            For Each baseBoard As Object In HardwareReport._lastSelectedItem
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_BaseBoard")
+            For Each baseBoard As Object In _queryResults
 
                 treeView.Nodes.Add(New TreeNode("Product: " & _
                                               baseBoard.Product, 1, 1))
@@ -221,8 +221,8 @@ Partial Module HardwareReport
 
             Next baseBoard
 
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_MotherboardDevice")
-            For Each motherboardDevice As Object In HardwareReport._lastSelectedItem
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_MotherboardDevice")
+            For Each motherboardDevice As Object In _queryResults
 
                 ' Primary and secondary bus types are joined with "; ", for example "PCI; ISA".
                 treeView.Nodes.Add(New TreeNode("Bus Type: " & _
@@ -233,100 +233,100 @@ Partial Module HardwareReport
 
             ' Each section node is added to the tree before its query runs. A query with no rows
             ' still leaves an empty section.
-            HardwareReport._rootNode = New TreeNode("On Board Device", 8, 8)
-            treeView.Nodes.Add(HardwareReport._rootNode)
+            _rootNode = New TreeNode("On Board Device", 8, 8)
+            treeView.Nodes.Add(_rootNode)
 
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_OnBoardDevice")
-            For Each onBoardDevice As Object In HardwareReport._lastSelectedItem
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_OnBoardDevice")
+            For Each onBoardDevice As Object In _queryResults
 
                 ' Double quotes are removed from the description before it becomes the node text.
-                HardwareReport._selectedNode = New TreeNode(onBoardDevice.Description.ToString().Replace("""", ""), 8, 8)
-                HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
+                _currentNode = New TreeNode(onBoardDevice.Description.ToString().Replace("""", ""), 8, 8)
+                _rootNode.Nodes.Add(_currentNode)
                 ' Entries are queued first, and PopulateNodes is called after them with the node
                 ' they belong under. Keep that order when adding fields.
-                HardwareReport._pendingEntries.Add("Device Type: " & _
+                _pendingEntries.Add("Device Type: " & _
                     GetDeviceTypeName(onBoardDevice.DeviceType) & _
                     "@1")
-                HardwareReport._pendingEntries.Add("Enabled: " & _
+                _pendingEntries.Add("Enabled: " & _
                     onBoardDevice.Enabled & "@1")
 
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+                PopulateNodes(_currentNode)
             Next onBoardDevice
 
-            HardwareReport._rootNode = New TreeNode("Bus", 3, 3)
-            treeView.Nodes.Add(HardwareReport._rootNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_Bus")
-            For Each bus As Object In HardwareReport._lastSelectedItem
+            _rootNode = New TreeNode("Bus", 3, 3)
+            treeView.Nodes.Add(_rootNode)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_Bus")
+            For Each bus As Object In _queryResults
 
-                HardwareReport._selectedNode = New TreeNode(bus.DeviceID, 3, 3)
-                HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-                HardwareReport._pendingEntries.Add("Bus Type: " & _
+                _currentNode = New TreeNode(bus.DeviceID, 3, 3)
+                _rootNode.Nodes.Add(_currentNode)
+                _pendingEntries.Add("Bus Type: " & _
                    GetBusTypeName(bus.BusType) & "@1")
-                HardwareReport._pendingEntries.Add("Bus Number: " & _
+                _pendingEntries.Add("Bus Number: " & _
                     bus.BusNum & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+                PopulateNodes(_currentNode)
             Next bus
 
-            HardwareReport._rootNode = New TreeNode("IDE Controller", 2, 2)
-            treeView.Nodes.Add(HardwareReport._rootNode)
+            _rootNode = New TreeNode("IDE Controller", 2, 2)
+            treeView.Nodes.Add(_rootNode)
             ' Only Name is requested because only Name is read. Controllers are listed straight
             ' under the section node, with no per-device child node.
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT Name From Win32_IDEController")
-            For Each ideController As Object In HardwareReport._lastSelectedItem
-                HardwareReport._pendingEntries.Add(ideController.Name & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._rootNode)
+            _queryResults = _wmiService.ExecQuery("SELECT Name From Win32_IDEController")
+            For Each ideController As Object In _queryResults
+                _pendingEntries.Add(ideController.Name & "@1")
+                PopulateNodes(_rootNode)
             Next ideController
 
-            HardwareReport._rootNode = New TreeNode("System Slot", 9, 9)
-            treeView.Nodes.Add(HardwareReport._rootNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_SystemSlot")
-            For Each systemSlot As Object In HardwareReport._lastSelectedItem
+            _rootNode = New TreeNode("System Slot", 9, 9)
+            treeView.Nodes.Add(_rootNode)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_SystemSlot")
+            For Each systemSlot As Object In _queryResults
                 ' The text reads Caption, then the designation in parentheses, then the usage
                 ' name, for example "Slot (PCI1) - In use".
-                HardwareReport._pendingEntries.Add(systemSlot.Caption & " (" & _
+                _pendingEntries.Add(systemSlot.Caption & " (" & _
                     systemSlot.SlotDesignation & ") - " & _
                     GetSlotUsageName(systemSlot.CurrentUsage) & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._rootNode)
+                PopulateNodes(_rootNode)
             Next systemSlot
 
-            ' Under this section, _selectedNode becomes each category node in turn: USB, serial,
+            ' Under this section, _currentNode becomes each category node in turn: USB, serial,
             ' parallel and 1394. Entries go under the category, not under a node per device.
-            HardwareReport._rootNode = New TreeNode("Motherboard Interface", 7, 7)
-            treeView.Nodes.Add(HardwareReport._rootNode)
+            _rootNode = New TreeNode("Motherboard Interface", 7, 7)
+            treeView.Nodes.Add(_rootNode)
 
-            HardwareReport._selectedNode = New TreeNode("USB", 4, 4)
-            HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT Name From Win32_USBController")
-            For Each usbController As Object In HardwareReport._lastSelectedItem
-                HardwareReport._pendingEntries.Add(usbController.Name & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+            _currentNode = New TreeNode("USB", 4, 4)
+            _rootNode.Nodes.Add(_currentNode)
+            _queryResults = _wmiService.ExecQuery("SELECT Name From Win32_USBController")
+            For Each usbController As Object In _queryResults
+                _pendingEntries.Add(usbController.Name & "@1")
+                PopulateNodes(_currentNode)
             Next usbController
 
-            HardwareReport._selectedNode = New TreeNode("Serial Port", 5, 5)
-            HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT * From Win32_SerialPort")
-            For Each serialPort As Object In HardwareReport._lastSelectedItem
+            _currentNode = New TreeNode("Serial Port", 5, 5)
+            _rootNode.Nodes.Add(_currentNode)
+            _queryResults = _wmiService.ExecQuery("SELECT * From Win32_SerialPort")
+            For Each serialPort As Object In _queryResults
                 ' ProviderType follows the port name after a single space.
-                HardwareReport._pendingEntries.Add(serialPort.Name & " " & _
+                _pendingEntries.Add(serialPort.Name & " " & _
                     serialPort.ProviderType & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+                PopulateNodes(_currentNode)
             Next serialPort
 
-            HardwareReport._selectedNode = New TreeNode("Parallel Port", 6, 6)
-            HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT Name From Win32_ParallelPort")
-            For Each parallelPort As Object In HardwareReport._lastSelectedItem
-                HardwareReport._pendingEntries.Add(parallelPort.Name & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+            _currentNode = New TreeNode("Parallel Port", 6, 6)
+            _rootNode.Nodes.Add(_currentNode)
+            _queryResults = _wmiService.ExecQuery("SELECT Name From Win32_ParallelPort")
+            For Each parallelPort As Object In _queryResults
+                _pendingEntries.Add(parallelPort.Name & "@1")
+                PopulateNodes(_currentNode)
             Next parallelPort
 
             ' Uses image 6, the same icon as Parallel Port.
-            HardwareReport._selectedNode = New TreeNode("1394 Controller", 6, 6)
-            HardwareReport._rootNode.Nodes.Add(HardwareReport._selectedNode)
-            HardwareReport._lastSelectedItem = HardwareReport._wmiService.ExecQuery("SELECT Name From Win32_1394Controller")
-            For Each firewireController As Object In HardwareReport._lastSelectedItem
-                HardwareReport._pendingEntries.Add(firewireController.Name & "@1")
-                HardwareReport.PopulateNodes(HardwareReport._selectedNode)
+            _currentNode = New TreeNode("1394 Controller", 6, 6)
+            _rootNode.Nodes.Add(_currentNode)
+            _queryResults = _wmiService.ExecQuery("SELECT Name From Win32_1394Controller")
+            For Each firewireController As Object In _queryResults
+                _pendingEntries.Add(firewireController.Name & "@1")
+                PopulateNodes(_currentNode)
             Next firewireController
 
         End Sub

@@ -1,14 +1,13 @@
 Namespace SystemInfo2
 Partial Module HardwareReport
     Dim _wmiService As Object = GetObject("WinMgmts:/root/cimv2")
-    Dim _lastSelectedItem As Object
-    Dim _cachedSender As Object
+    Dim _queryResults As Object
+    Dim _operatingSystem As Object
     Dim _pendingEntries As New ArrayList
     Dim _rootNode As TreeNode
-    Dim _selectedNode As TreeNode
-    Dim _hoverNode As TreeNode
+    Dim _currentNode As TreeNode
     Dim _lastKey As String
-    Dim _lastLevel As Byte
+    Dim _count As Byte
     Dim _currentText As String
     Dim _currentImage As Byte
     Private Sub PopulateNodes(ByVal parentNode As TreeNode)
