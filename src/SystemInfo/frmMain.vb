@@ -429,9 +429,9 @@ Public Class frmMain
 
             ' The collapse button's state follows whether the first root node ended up expanded.
             If tvDetails.Nodes.Item(0).IsExpanded = True Then
-                Me.Change_btiCollapse2(False)
+                Me.ChangeBtiCollapse(False)
             Else
-                Me.Change_btiCollapse2(True)
+                Me.ChangeBtiCollapse(True)
             End If
         Catch
             ' A failure before the EndUpdate above would leave the tree no longer repainting.
@@ -468,19 +468,19 @@ Public Class frmMain
         ' expands it.
         If btiCollapse.Tag = "0" Then
             tvDetails.CollapseAll()
-            Change_btiCollapse2(True)
+            ChangeBtiCollapse(True)
         Else
             tvDetails.ExpandAll()
-            Change_btiCollapse2(False)
+            ChangeBtiCollapse(False)
         End If
     End Sub
     ''' <summary>
     ''' True marks the tree as collapsed: Tag "1" and the expand image. False marks it expanded: Tag
     ''' "0" and the collapse image.
     ''' </summary>
-    Private Sub Change_btiCollapse2(ByVal boolB As Boolean)
+    Private Sub ChangeBtiCollapse(ByVal collapsed As Boolean)
 
-        If boolB = True Then
+        If collapsed = True Then
             btiCollapse.Tag = "1"
             Me.btiCollapse.Image = My.Resources.Expend24
         Else
@@ -539,14 +539,14 @@ Public Class frmMain
     ''' GetTempPath already ends with a separator, so the path holds a doubled backslash, which
     ''' Windows accepts. Every export writes to this same file.
     ''' </summary>
-    Dim sw As String = System.IO.Path.GetTempPath & "\temp.html"
+    Dim exportFile As String = System.IO.Path.GetTempPath & "\temp.html"
     Private Sub BIExportToHtml_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BIExportToHtml.Click
-        TreeView2Html(tvDetails, sw, "Обнаруженный результат " & Me.Text & " (" & tvKind.SelectedNode.Text & ")")
-        While System.IO.File.Exists(sw) = False
+        TreeView2Html(tvDetails, exportFile, "Обнаруженный результат " & Me.Text & " (" & tvKind.SelectedNode.Text & ")")
+        While System.IO.File.Exists(exportFile) = False
             Application.DoEvents()
         End While
         ' Starting an .html path opens it in the program associated with .html files.
-        Process.Start(sw)
+        Process.Start(exportFile)
     End Sub
 End Class
 End Namespace
