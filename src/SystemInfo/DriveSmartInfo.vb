@@ -14,35 +14,35 @@ Namespace SystemInfo
             ' moment, so a later change to those fields only shows in instances created
             ' afterwards.
             Attributes = New Dictionary(Of Integer, Smart) From {
-                {0, New Smart(STR_1)},
-                {1, New Smart(STR_2)},
-                {2, New Smart(STR_3)},
-                {3, New Smart(STR_4)},
-                {4, New Smart(str5)},
-                {5, New Smart(STR_6)},
-                {7, New Smart(STR_7)},
-                {8, New Smart(STR_8)},
-                {9, New Smart(str9)},
-                {10, New Smart(STR_10)},
-                {12, New Smart(STR_11)},
-                {171, New Smart(STR_12)},
-                {172, New Smart(STR_13)},
-                {173, New Smart(STR_14)},
-                {174, New Smart(STR_15)},
-                {183, New Smart(STR_16)},
-                {184, New Smart(STR_17)},
-                {187, New Smart(STR_18)},
-                {188, New Smart(STR_19)},
-                {189, New Smart(STR_20)},
-                {190, New Smart(STR_21)},
-                {194, New Smart(str22)},
-                {195, New Smart(STR_23)},
-                {197, New Smart(STR_24)},
-                {198, New Smart(STR_25)},
-                {199, New Smart(STR_26)},
-                {240, New Smart(STR_27)},
-                {241, New Smart(STR_28)},
-                {242, New Smart(STR_29)}
+                {0, New Smart(InvalidName)},
+                {1, New Smart(ReadErrorRateName)},
+                {2, New Smart(ThroughputPerformanceName)},
+                {3, New Smart(SpinUpTimeName)},
+                {4, New Smart(StartStopCountName)},
+                {5, New Smart(ReallocatedSectorsCountName)},
+                {7, New Smart(SeekErrorRateName)},
+                {8, New Smart(SeekTimePerformanceName)},
+                {9, New Smart(PowerOnHoursName)},
+                {10, New Smart(SpinRetryCountName)},
+                {12, New Smart(PowerCycleCountName)},
+                {171, New Smart(ProgramFailCountName)},
+                {172, New Smart(EraseFailCountName)},
+                {173, New Smart(WearLevelingCountName)},
+                {174, New Smart(UnexpectedPowerLossCountName)},
+                {183, New Smart(RuntimeBadBlockName)},
+                {184, New Smart(EndToEndErrorName)},
+                {187, New Smart(ReportedUncorrectableErrorsName)},
+                {188, New Smart(CommandTimeoutName)},
+                {189, New Smart(HighFlyWritesName)},
+                {190, New Smart(AirflowTemperatureName)},
+                {194, New Smart(TemperatureName)},
+                {195, New Smart(HardwareEccRecoveredName)},
+                {197, New Smart(CurrentPendingSectorCountName)},
+                {198, New Smart(UncorrectableSectorCountName)},
+                {199, New Smart(UltraDmaCrcErrorCountName)},
+                {240, New Smart(HeadFlyingHoursName)},
+                {241, New Smart(TotalLbasWrittenName)},
+                {242, New Smart(TotalLbasReadName)}
             }
         End Sub
 
@@ -63,35 +63,35 @@ Namespace SystemInfo
         ''' Shared initializers run once, before the class is first used, so each name is read from
         ''' the resources a single time.
         ''' </summary>
-        Private Shared STR_1 As String = A.GetRes(2020)
-        Private Shared STR_2 As String = A.GetRes(2035)
-        Private Shared STR_3 As String = A.GetRes(2066)
-        Private Shared STR_4 As String = A.GetRes(2111)
-        Public Shared str5 As String = A.GetRes(2136)
-        Private Shared STR_6 As String = A.GetRes(2165)
-        Private Shared STR_7 As String = A.GetRes(2216)
-        Private Shared STR_8 As String = A.GetRes(2247)
-        Public Shared str9 As String = A.GetRes(2290)
-        Private Shared STR_10 As String = A.GetRes(2319)
-        Private Shared STR_11 As String = A.GetRes(2352)
-        Private Shared STR_12 As String = A.GetRes(2387)
-        Private Shared STR_13 As String = A.GetRes(2432)
-        Private Shared STR_14 As String = A.GetRes(2473)
-        Private Shared STR_15 As String = A.GetRes(2520)
-        Private Shared STR_16 As String = A.GetRes(2575)
-        Private Shared STR_17 As String = A.GetRes(2628)
-        Private Shared STR_18 As String = A.GetRes(2661)
-        Private Shared STR_19 As String = A.GetRes(2720)
-        Private Shared STR_20 As String = A.GetRes(2751)
-        Private Shared STR_21 As String = A.GetRes(2782)
-        Public Shared str22 As String = A.GetRes(1139)
-        Private Shared STR_23 As String = A.GetRes(2821)
-        Private Shared STR_24 As String = A.GetRes(2866)
-        Private Shared STR_25 As String = A.GetRes(2923)
-        Private Shared STR_26 As String = A.GetRes(2996)
-        Private Shared STR_27 As String = A.GetRes(3045)
-        Private Shared STR_28 As String = A.GetRes(3080)
-        Private Shared STR_29 As String = A.GetRes(3117)
+        Private Shared InvalidName As String = A.GetRes(2020)
+        Private Shared ReadErrorRateName As String = A.GetRes(2035)
+        Private Shared ThroughputPerformanceName As String = A.GetRes(2066)
+        Private Shared SpinUpTimeName As String = A.GetRes(2111)
+        Public Shared StartStopCountName As String = A.GetRes(2136)
+        Private Shared ReallocatedSectorsCountName As String = A.GetRes(2165)
+        Private Shared SeekErrorRateName As String = A.GetRes(2216)
+        Private Shared SeekTimePerformanceName As String = A.GetRes(2247)
+        Public Shared PowerOnHoursName As String = A.GetRes(2290)
+        Private Shared SpinRetryCountName As String = A.GetRes(2319)
+        Private Shared PowerCycleCountName As String = A.GetRes(2352)
+        Private Shared ProgramFailCountName As String = A.GetRes(2387)
+        Private Shared EraseFailCountName As String = A.GetRes(2432)
+        Private Shared WearLevelingCountName As String = A.GetRes(2473)
+        Private Shared UnexpectedPowerLossCountName As String = A.GetRes(2520)
+        Private Shared RuntimeBadBlockName As String = A.GetRes(2575)
+        Private Shared EndToEndErrorName As String = A.GetRes(2628)
+        Private Shared ReportedUncorrectableErrorsName As String = A.GetRes(2661)
+        Private Shared CommandTimeoutName As String = A.GetRes(2720)
+        Private Shared HighFlyWritesName As String = A.GetRes(2751)
+        Private Shared AirflowTemperatureName As String = A.GetRes(2782)
+        Public Shared TemperatureName As String = A.GetRes(1139)
+        Private Shared HardwareEccRecoveredName As String = A.GetRes(2821)
+        Private Shared CurrentPendingSectorCountName As String = A.GetRes(2866)
+        Private Shared UncorrectableSectorCountName As String = A.GetRes(2923)
+        Private Shared UltraDmaCrcErrorCountName As String = A.GetRes(2996)
+        Private Shared HeadFlyingHoursName As String = A.GetRes(3045)
+        Private Shared TotalLbasWrittenName As String = A.GetRes(3080)
+        Private Shared TotalLbasReadName As String = A.GetRes(3117)
 
         ''' <summary>
         ''' Must run before any DriveSmartInfo is created for the changed names to appear. Each
@@ -100,35 +100,35 @@ Namespace SystemInfo
         ''' </summary>
         Public Shared Sub TranslateText()
             If Not MultiLanguage.CurrentLanguage = MultiLanguage.LanguageType.English.ToString Then
-                MultiLanguage.StringUpdateLangText(STR_1, 2851)
-                MultiLanguage.StringUpdateLangText(STR_2, 2852)
-                MultiLanguage.StringUpdateLangText(STR_3, 2853)
-                MultiLanguage.StringUpdateLangText(STR_4, 2854)
-                MultiLanguage.StringUpdateLangText(str5, 2855)
-                MultiLanguage.StringUpdateLangText(STR_6, 2856)
-                MultiLanguage.StringUpdateLangText(STR_7, 2857)
-                MultiLanguage.StringUpdateLangText(STR_8, 2858)
-                MultiLanguage.StringUpdateLangText(str9, 2859)
-                MultiLanguage.StringUpdateLangText(STR_10, 2860)
-                MultiLanguage.StringUpdateLangText(STR_11, 2861)
-                MultiLanguage.StringUpdateLangText(STR_12, 2862)
-                MultiLanguage.StringUpdateLangText(STR_13, 2863)
-                MultiLanguage.StringUpdateLangText(STR_14, 2864)
-                MultiLanguage.StringUpdateLangText(STR_15, 2865)
-                MultiLanguage.StringUpdateLangText(STR_16, 2866)
-                MultiLanguage.StringUpdateLangText(STR_17, 2867)
-                MultiLanguage.StringUpdateLangText(STR_18, 2868)
-                MultiLanguage.StringUpdateLangText(STR_19, 2869)
-                MultiLanguage.StringUpdateLangText(STR_20, 2870)
-                MultiLanguage.StringUpdateLangText(STR_21, 2871)
-                MultiLanguage.StringUpdateLangText(str22, 2872)
-                MultiLanguage.StringUpdateLangText(STR_23, 2873)
-                MultiLanguage.StringUpdateLangText(STR_24, 2874)
-                MultiLanguage.StringUpdateLangText(STR_25, 2875)
-                MultiLanguage.StringUpdateLangText(STR_26, 2876)
-                MultiLanguage.StringUpdateLangText(STR_27, 2877)
-                MultiLanguage.StringUpdateLangText(STR_28, 2878)
-                MultiLanguage.StringUpdateLangText(STR_29, 2879)
+                MultiLanguage.StringUpdateLangText(InvalidName, 2851)
+                MultiLanguage.StringUpdateLangText(ReadErrorRateName, 2852)
+                MultiLanguage.StringUpdateLangText(ThroughputPerformanceName, 2853)
+                MultiLanguage.StringUpdateLangText(SpinUpTimeName, 2854)
+                MultiLanguage.StringUpdateLangText(StartStopCountName, 2855)
+                MultiLanguage.StringUpdateLangText(ReallocatedSectorsCountName, 2856)
+                MultiLanguage.StringUpdateLangText(SeekErrorRateName, 2857)
+                MultiLanguage.StringUpdateLangText(SeekTimePerformanceName, 2858)
+                MultiLanguage.StringUpdateLangText(PowerOnHoursName, 2859)
+                MultiLanguage.StringUpdateLangText(SpinRetryCountName, 2860)
+                MultiLanguage.StringUpdateLangText(PowerCycleCountName, 2861)
+                MultiLanguage.StringUpdateLangText(ProgramFailCountName, 2862)
+                MultiLanguage.StringUpdateLangText(EraseFailCountName, 2863)
+                MultiLanguage.StringUpdateLangText(WearLevelingCountName, 2864)
+                MultiLanguage.StringUpdateLangText(UnexpectedPowerLossCountName, 2865)
+                MultiLanguage.StringUpdateLangText(RuntimeBadBlockName, 2866)
+                MultiLanguage.StringUpdateLangText(EndToEndErrorName, 2867)
+                MultiLanguage.StringUpdateLangText(ReportedUncorrectableErrorsName, 2868)
+                MultiLanguage.StringUpdateLangText(CommandTimeoutName, 2869)
+                MultiLanguage.StringUpdateLangText(HighFlyWritesName, 2870)
+                MultiLanguage.StringUpdateLangText(AirflowTemperatureName, 2871)
+                MultiLanguage.StringUpdateLangText(TemperatureName, 2872)
+                MultiLanguage.StringUpdateLangText(HardwareEccRecoveredName, 2873)
+                MultiLanguage.StringUpdateLangText(CurrentPendingSectorCountName, 2874)
+                MultiLanguage.StringUpdateLangText(UncorrectableSectorCountName, 2875)
+                MultiLanguage.StringUpdateLangText(UltraDmaCrcErrorCountName, 2876)
+                MultiLanguage.StringUpdateLangText(HeadFlyingHoursName, 2877)
+                MultiLanguage.StringUpdateLangText(TotalLbasWrittenName, 2878)
+                MultiLanguage.StringUpdateLangText(TotalLbasReadName, 2879)
             End If
         End Sub
     End Class

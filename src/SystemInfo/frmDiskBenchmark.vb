@@ -17,11 +17,11 @@ Public Class frmDiskBenchmark
     Dim fontSizeResult As Single = 25
     Dim fontSizeBenchmarking As Single = 11
 
-    Dim str1 As String = "All"
-    Dim str2 As String = "Benchmarking"
-    Dim str3 As String = "Benchmarking"
-    Dim str4 As String = "Reading"
-    Dim str5 As String = "Writing"
+    Dim textAll As String = "All"
+    Dim textAllRunning As String = "Benchmarking"
+    Dim textBenchmarking As String = "Benchmarking"
+    Dim textReading As String = "Reading"
+    Dim textWriting As String = "Writing"
 
     Private Sub frmDiskBenchmark_Load(sender As Object, e As EventArgs) Handles Me.Load
         Call MultiLanguage()
@@ -40,16 +40,16 @@ Public Class frmDiskBenchmark
             Dim caption As String = disk.Caption
             Dim deviceID As String = disk.DeviceID
 
-            Dim result As ArrayList = W10MPCL.DetectHardwares.DiskDrive_DeviceID_To_DiskPartition_DeviceID(deviceID)
+            Dim partitionIDs As ArrayList = W10MPCL.DetectHardwares.DiskDrive_DeviceID_To_DiskPartition_DeviceID(deviceID)
 
-            For Each str As String In result
-                Dim result1 = W10MPCL.DetectHardwares.GetPartitionUppercaseFromWin32_DiskPartition_DeviceID(str)
+            For Each partitionID As String In partitionIDs
+                Dim partitionInfo = W10MPCL.DetectHardwares.GetPartitionUppercaseFromWin32_DiskPartition_DeviceID(partitionID)
 
                 ' The caption goes first so the matching loop can read it back from index 0.
-                result1.Insert(0, caption)
+                partitionInfo.Insert(0, caption)
 
                 ReDim Preserve partitionList(count)
-                partitionList(count) = result1
+                partitionList(count) = partitionInfo
                 count = count + 1
 
                 ' Keeps the window responsive during the WMI query.
@@ -122,15 +122,15 @@ Public Class frmDiskBenchmark
             Call W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXAll, 2952)
             Call W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXSeq, 2954)
 
-            Call W10MPCL.MultiLanguage.StringUpdateLangText(str1, 2952)
-            Call W10MPCL.MultiLanguage.StringUpdateLangText(str2, 2953)
-            Call W10MPCL.MultiLanguage.StringUpdateLangText(str3, 2958)
-            Call W10MPCL.MultiLanguage.StringUpdateLangText(str4, 2955)
-            Call W10MPCL.MultiLanguage.StringUpdateLangText(str5, 2956)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(textAll, 2952)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(textAllRunning, 2953)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(textBenchmarking, 2958)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(textReading, 2955)
+            Call W10MPCL.MultiLanguage.StringUpdateLangText(textWriting, 2956)
 
             ' The " Speed" suffix is added only in this branch.
-            lblRead.Text = str4 & " Speed"
-            lblWrite.Text = str5 & " Speed"
+            lblRead.Text = textReading & " Speed"
+            lblWrite.Text = textWriting & " Speed"
         End If
     End Sub
 
@@ -143,7 +143,7 @@ Public Class frmDiskBenchmark
         ' replaced by translated strings.
         If btnXAll.Tag = "btnxAll" Then
 
-            btnXAll.Text = str2
+            btnXAll.Text = textAllRunning
             btnXAll.Tag = "btnxBenchmarking"
 
             lblSeqRead.Text = ""
@@ -168,7 +168,7 @@ Public Class frmDiskBenchmark
             BackgroundWorker1.WorkerSupportsCancellation = True
             BackgroundWorker1.RunWorkerAsync()
         Else
-            btnXAll.Text = str1
+            btnXAll.Text = textAll
             btnXAll.Tag = "btnxAll"
 
             ' All stays disabled after a cancel request until DoWork reaches its next check
@@ -282,8 +282,8 @@ Public Class frmDiskBenchmark
                       lblSeqRead.Font = New Font(lblSeqRead.Font.FontFamily, fontSizeBenchmarking)
                       lblSeqWrite.Font = New Font(lblSeqWrite.Font.FontFamily, fontSizeBenchmarking)
 
-                      lblSeqRead.Text = str3 & "..."
-                      lblSeqWrite.Text = str3 & "..."
+                      lblSeqRead.Text = textBenchmarking & "..."
+                      lblSeqWrite.Text = textBenchmarking & "..."
 
                       ' Lets the "Benchmarking..." text paint before the blocking Run call.
                       Application.DoEvents()
@@ -305,11 +305,11 @@ Public Class frmDiskBenchmark
 
     Private Sub _512KReadWrite(ByVal tester As Benchmark.Benchmark)
         Me.Invoke(Sub()
-                      lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, 11)
-                      lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, 11)
+                      lbl512KRead.Font = New Font(lbl512KRead.Font.FontFamily, fontSizeBenchmarking)
+                      lbl512KWrite.Font = New Font(lbl512KWrite.Font.FontFamily, fontSizeBenchmarking)
 
-                      lbl512KRead.Text = str3 & "..."
-                      lbl512KWrite.Text = str3 & "..."
+                      lbl512KRead.Text = textBenchmarking & "..."
+                      lbl512KWrite.Text = textBenchmarking & "..."
                       Application.DoEvents()
                   End Sub)
 
@@ -332,8 +332,8 @@ Public Class frmDiskBenchmark
                       lbl4KRead.Font = New Font(lbl4KRead.Font.FontFamily, fontSizeBenchmarking)
                       lbl4KWrite.Font = New Font(lbl4KWrite.Font.FontFamily, fontSizeBenchmarking)
 
-                      lbl4KRead.Text = str3 & "..."
-                      lbl4KWrite.Text = str3 & "..."
+                      lbl4KRead.Text = textBenchmarking & "..."
+                      lbl4KWrite.Text = textBenchmarking & "..."
                       Application.DoEvents()
                   End Sub)
 
@@ -361,7 +361,7 @@ Public Class frmDiskBenchmark
         If e.Error IsNot Nothing Then
             MessageBox.Show(e.Error.Message)
         End If
-        btnXAll.Text = str1
+        btnXAll.Text = textAll
         btnXAll.Tag = "btnxAll"
 
         btnXAll.Enabled = True

@@ -3,7 +3,7 @@ Imports W10MPCL
 
 Namespace SystemInfo
 Public Class frmHDDReport
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmHDDReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         MultiLanguage()
         SetControlProperty()
 
@@ -11,8 +11,8 @@ Public Class frmHDDReport
         ' This needs SetControlProperty to run first, because that is where questionIcon is
         ' assigned.
         pbHelp.Image = questionIcon
-        ' This runs after MultiLanguage so the tip shows the translated str3.
-        BalloonTip1.SetBalloonText(pbHelp, str3)
+        ' This runs after MultiLanguage so the tip shows the translated textHelp.
+        BalloonTip1.SetBalloonText(pbHelp, textHelp)
 
         DriveSmartInfo.TranslateText()
         dicSmartInfo = GetAllDisks()
@@ -27,7 +27,7 @@ Public Class frmHDDReport
     End Sub
 
     Private Sub MultiLanguage()
-        ' For English, the designer texts and the defaults in str1 to str3 are kept.
+        ' For English, the designer texts and the default texts at the end are kept.
         If W10MPCL.MultiLanguage.CurrentLanguage <> W10MPCL.MultiLanguage.LanguageType.English.ToString Then
             W10MPCL.MultiLanguage.ComponentUpdateLangText(Me, 2887)
 
@@ -42,9 +42,9 @@ Public Class frmHDDReport
             W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXRefresh, 86)
             W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXClose, 5)
 
-            W10MPCL.MultiLanguage.StringUpdateLangText(str1, 2884)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str2, 360)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str3, 2886)
+            W10MPCL.MultiLanguage.StringUpdateLangText(textCritical, 2884)
+            W10MPCL.MultiLanguage.StringUpdateLangText(textOK, 360)
+            W10MPCL.MultiLanguage.StringUpdateLangText(textHelp, 2886)
         End If
     End Sub
 
@@ -82,10 +82,10 @@ Public Class frmHDDReport
                 Dim aCell = New DevComponents.AdvTree.Cell()
 
                 If Ideal(strID) = 1 Then
-                    aCell.Text = str2
+                    aCell.Text = textOK
                     aCell.Images.Image = MyClsIcon.GetImageFromMyDLLByDPI(27, 16)
                 ElseIf Ideal(strID) = -1 Then
-                    aCell.Text = str1
+                    aCell.Text = textCritical
                     aCell.Images.Image = MyClsIcon.GetImageFromMyDLLByDPI(28, 16)
                 Else
                     aCell.Images.Image = Nothing
@@ -105,9 +105,9 @@ Public Class frmHDDReport
             End If
         Next
 
-        lblTemperature.Text = DriveSmartInfo.str22 & ": " & Temperature & "??C"
-        lblPowerOnCount.Text = DriveSmartInfo.str5 & ": " & PowerOnCount
-        lblPowerOnHours.Text = DriveSmartInfo.str9 & ": " & PowerOnHours
+        lblTemperature.Text = DriveSmartInfo.TemperatureName & ": " & Temperature & "??C"
+        lblPowerOnCount.Text = DriveSmartInfo.StartStopCountName & ": " & PowerOnCount
+        lblPowerOnHours.Text = DriveSmartInfo.PowerOnHoursName & ": " & PowerOnHours
         atDriveSmartInfo.EndUpdate()
     End Sub
 
@@ -167,8 +167,8 @@ Public Class frmHDDReport
     End Sub
 
     Dim questionIcon As Bitmap
-    Dim str1 As String = "Critical"
-    Dim str2 As String = "OK"
-    Dim str3 As String = "??"
+    Dim textCritical As String = "Critical"
+    Dim textOK As String = "OK"
+    Dim textHelp As String = "??"
 End Class
 End Namespace
