@@ -4,7 +4,6 @@ Imports Microsoft.Win32
 Imports System.IO
 Imports System.Reflection
 Imports System.IO.Ports
-Imports VMPCL.Net
 Imports System.Diagnostics.Process
 
 Namespace SystemInfo

@@ -2,7 +2,6 @@ Imports System.Management
 Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography
 Imports DevComponents.DotNetBar
-Imports VMPCL
 
 Namespace SystemInfo
 Partial Module Module1

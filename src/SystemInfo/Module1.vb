@@ -2,7 +2,6 @@ Imports System.Management
 Imports DevComponents.DotNetBar
 Imports System.Windows.Forms
 Imports System.Security.Cryptography
-Imports VMPCL
 
 Namespace SystemInfo
 Partial Module Module1
